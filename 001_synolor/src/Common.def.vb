@@ -11,3 +11,7 @@ Public Enum enumVersionValidity
     eServerNewer
     eError
 End Enum
+Public Enum enumEnvelope
+    min
+    max
+End Enum

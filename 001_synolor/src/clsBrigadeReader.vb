@@ -37,6 +37,7 @@ Public Class clsBrigadeReader
         'Sätter settingsen
         info.ResultData = iResult
         info.ProjectData = iProject
+        SetLineDirectionTrans(info)
 
         ' Lists created as temporary storage
         Dim retInput As List(Of Object) = New List(Of Object)

@@ -14,6 +14,7 @@ Public Class clsImport
         End Get
         Set(ByVal value As String)
             mFilePath = value
+            SetSettings()
         End Set
     End Property
     Public Sub SetFilePath(ByVal sz As String)

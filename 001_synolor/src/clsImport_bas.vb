@@ -23,7 +23,7 @@ Public Sub OpenInputfile()
             If Info.FilePath IsNot Nothing Then
                 ' Strips the last "\"-separated segment and keeps the trailing backslash, e.g.
                 ' "C:\proj\a.xml" minus "a.xml" gives "C:\proj\".
-                .InitialDirectory = Info.FilePath.Substring(0, Info.FilePath.Length - Info.FilePath.Split("\"c).Reverse(0).Length)
+                .InitialDirectory = Info.FilePath.Substring(0, Info.FilePath.Length - Info.FilePath.Split("\"c).Reverse()(0).Length)
             End If
         End If
         .FilterIndex = 1

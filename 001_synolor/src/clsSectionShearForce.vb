@@ -11,7 +11,7 @@ Public Class clsSectionShearForce
     Private ColName As New List(Of String) From {
         "line",
         "section",
-        "MEd_min",
+        "NEd_min",
         "MEd_min",
         "VEd_min",
         "VpEd_min",

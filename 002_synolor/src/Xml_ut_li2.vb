@@ -1466,3 +1466,257 @@ Public Class Input
         End Set
     End Property
 End Class
+
+<System.SerializableAttribute(), _
+ System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.17929"), _
+ System.Diagnostics.DebuggerStepThroughAttribute(), _
+ System.ComponentModel.DesignerCategoryAttribute("code"), _
+ System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)> _
+Public Class InputInfo
+
+    Private softwareProductField As String
+    Private softwareVersionField As String
+    Private fileCreatedDateField As String
+    Private fileCreatedTimeField As String
+    Private projectDataField As InputInfoProjectData
+    Private resultDataField As InputInfoResultData
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property SoftwareProduct() As String
+        Get
+            Return Me.softwareProductField
+        End Get
+        Set(value As String)
+            Me.softwareProductField = value
+        End Set
+    End Property
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property SoftwareVersion() As String
+        Get
+            Return Me.softwareVersionField
+        End Get
+        Set(value As String)
+            Me.softwareVersionField = value
+        End Set
+    End Property
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property FileCreatedDate() As String
+        Get
+            Return Me.fileCreatedDateField
+        End Get
+        Set(value As String)
+            Me.fileCreatedDateField = value
+        End Set
+    End Property
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property FileCreatedTime() As String
+        Get
+            Return Me.fileCreatedTimeField
+        End Get
+        Set(value As String)
+            Me.fileCreatedTimeField = value
+        End Set
+    End Property
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property ProjectData() As InputInfoProjectData
+        Get
+            Return Me.projectDataField
+        End Get
+        Set(value As InputInfoProjectData)
+            Me.projectDataField = value
+        End Set
+    End Property
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property ResultData() As InputInfoResultData
+        Get
+            Return Me.resultDataField
+        End Get
+        Set(value As InputInfoResultData)
+            Me.resultDataField = value
+        End Set
+    End Property
+End Class
+
+<System.SerializableAttribute(), _
+ System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.17929"), _
+ System.Diagnostics.DebuggerStepThroughAttribute(), _
+ System.ComponentModel.DesignerCategoryAttribute("code"), _
+ System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)> _
+Public Class InputInfoProjectData
+
+    Private idField As String
+    Private line1Field As String
+    Private nameField As String
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property Id() As String
+        Get
+            Return Me.idField
+        End Get
+        Set(value As String)
+            Me.idField = value
+        End Set
+    End Property
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property Line1() As String
+        Get
+            Return Me.line1Field
+        End Get
+        Set(value As String)
+            Me.line1Field = value
+        End Set
+    End Property
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property Name() As String
+        Get
+            Return Me.nameField
+        End Get
+        Set(value As String)
+            Me.nameField = value
+        End Set
+    End Property
+End Class
+
+<System.SerializableAttribute(), _
+ System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.17929"), _
+ System.Diagnostics.DebuggerStepThroughAttribute(), _
+ System.ComponentModel.DesignerCategoryAttribute("code"), _
+ System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)> _
+Public Class InputInfoResultData
+
+    Private classAValueField As String
+    Private classBValueField As String
+    Private lineDirectionField As String
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property ClassAValue() As String
+        Get
+            Return Me.classAValueField
+        End Get
+        Set(value As String)
+            Me.classAValueField = value
+        End Set
+    End Property
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property ClassBValue() As String
+        Get
+            Return Me.classBValueField
+        End Get
+        Set(value As String)
+            Me.classBValueField = value
+        End Set
+    End Property
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property LineDirection() As String
+        Get
+            Return Me.lineDirectionField
+        End Get
+        Set(value As String)
+            Me.lineDirectionField = value
+        End Set
+    End Property
+End Class
+
+<System.SerializableAttribute(), _
+ System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.17929"), _
+ System.Diagnostics.DebuggerStepThroughAttribute(), _
+ System.ComponentModel.DesignerCategoryAttribute("code"), _
+ System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)> _
+Public Class InputNodes
+
+    Private nodeField As Node()
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    <System.Xml.Serialization.XmlElementAttribute("Node", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property Node() As Node()
+        Get
+            Return Me.nodeField
+        End Get
+        Set(value As Node())
+            Me.nodeField = value
+        End Set
+    End Property
+End Class
+
+<System.SerializableAttribute(), _
+ System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.17929"), _
+ System.Diagnostics.DebuggerStepThroughAttribute(), _
+ System.ComponentModel.DesignerCategoryAttribute("code"), _
+ System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)> _
+Public Class InputElements
+
+    Private elementField As Element()
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    <System.Xml.Serialization.XmlElementAttribute("Element", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property Element() As Element()
+        Get
+            Return Me.elementField
+        End Get
+        Set(value As Element())
+            Me.elementField = value
+        End Set
+    End Property
+End Class
+
+<System.SerializableAttribute(), _
+ System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.17929"), _
+ System.Diagnostics.DebuggerStepThroughAttribute(), _
+ System.ComponentModel.DesignerCategoryAttribute("code"), _
+ System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)> _
+Public Class InputResultNodeLine
+
+    Private idField As String
+    Private nodeField As Node()
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property Id() As String
+        Get
+            Return Me.idField
+        End Get
+        Set(value As String)
+            Me.idField = value
+        End Set
+    End Property
+
+    <System.Xml.Serialization.XmlElementAttribute("Node", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+    Public Property Node() As Node()
+        Get
+            Return Me.nodeField
+        End Get
+        Set(value As Node())
+            Me.nodeField = value
+        End Set
+    End Property
+End Class

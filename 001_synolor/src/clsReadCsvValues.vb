@@ -1,0 +1,49 @@
+''' <summary>
+''' Reads the values of one ';'-separated row by column name. Col and ColName name the wanted
+''' columns, Init finds them in the header row, ValuesFormCsvString splits a data row and
+''' GetColValue gives the text of a wanted column.
+''' </summary>
+Public Class clsReadCsvValues
+    Private m_ColName As New Dictionary(Of Integer, String)
+    Private m_ColPos As New Dictionary(Of Integer, Integer)
+    Private m_Values() As String = {}
+
+    Public Property Cols As Integer
+    Public Property Col As Integer
+
+    Public Property ColName As String
+        Get
+            Return m_ColName(Col)
+        End Get
+        Set(value As String)
+            m_ColName(Col) = value
+        End Set
+    End Property
+
+    Public Sub New()
+    End Sub
+
+    Public Sub Init(ByVal headerRow As String)
+        Dim heads As List(Of String) = headerRow.Split(";"c).Select(Function(s) s.Trim()).ToList()
+        m_ColPos.Clear()
+        For Each pair As KeyValuePair(Of Integer, String) In m_ColName
+            m_ColPos(pair.Key) = heads.IndexOf(pair.Value)
+        Next
+    End Sub
+
+    Public Sub ValuesFormCsvString(ByVal row As String)
+        m_Values = row.Split(";"c)
+    End Sub
+
+    ''' <summary>
+    ''' The text of column col in the current row, Nothing when the header lacks it. A decimal
+    ''' comma or point is given as the current culture's separator, so "1200,0" reads as 1200
+    ''' whatever the machine's culture.
+    ''' </summary>
+    Public Function GetColValue(ByVal col As Integer) As String
+        Dim pos As Integer = m_ColPos(col)
+        If pos < 0 Or pos >= m_Values.Length Then Return Nothing
+        Dim sep As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+        Return m_Values(pos).Trim().Replace(",", sep).Replace(".", sep)
+    End Function
+End Class

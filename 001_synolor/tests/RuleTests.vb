@@ -1,0 +1,46 @@
+Imports System.Globalization
+Imports System.Threading
+
+Public Class RuleTests
+
+    <Fact>
+    Sub Csv_numbers_read_alike_in_every_culture()
+        Dim values As New clsReadCsvValues
+        values.Cols = 2
+        values.Col = 0
+        values.ColName = "a"
+        values.Col = 1
+        values.ColName = "b"
+        values.Init("b;x;a;")
+        values.ValuesFormCsvString("1200,5;7;2.25;")
+        Dim culture = Thread.CurrentThread.CurrentCulture
+        Try
+            For Each name As String In {"en-US", "sv-SE"}
+                Thread.CurrentThread.CurrentCulture = New CultureInfo(name)
+                Assert.Equal(1200.5!, CSng(values.GetColValue(1)))
+                Assert.Equal(2.25!, CSng(values.GetColValue(0)))
+            Next
+        Finally
+            Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
+    Sub Shear_keeps_the_side_with_the_largest_absolute_shear_in_MN()
+        Dim store As New clsSectionShearForce_bas(clsSectionShearForce_bas.enumType.ULSShear)
+        Dim row As clsSectionShearForce_bas.structSectionForce_NMVV
+        row.NEdmax = 1 : row.MEdmax = 2 : row.VEdmax = 50 : row.VpEdmax = 3
+        row.NEdmin = -1 : row.MEdmin = -2 : row.VEdmin = -40 : row.VpEdmin = -3
+        Dim second = row
+        second.VEdmin = -80
+        store.AddMax(0, 0, New List(Of clsSectionShearForce_bas.structSectionForce_NMVV) From {row})
+        store.AddMax(0, 1, New List(Of clsSectionShearForce_bas.structSectionForce_NMVV) From {row, second})
+
+        Assert.Equal(0.05!, store.m_SectionForceList.Values(0).VEd)
+        Dim max = store.GetForce(0, 0)
+        Assert.Equal({1.0!, 2.0!, 50.0!, 3.0!}, {max.NEd, max.MEd, max.VEd, max.VpEd})
+        Dim min = store.GetForce(0, 1)
+        Assert.Equal({-1.0!, -2.0!, -80.0!, -3.0!}, {min.NEd, min.MEd, min.VEd, min.VpEd})
+        Assert.Equal(0.0!, store.GetForce(1, 0).VEd)
+    End Sub
+End Class
