@@ -81,6 +81,26 @@ Public Enum enumInPar
     ''' Follows the 57 section-force members, so adding a group of six moves it to 70.
     ''' </summary>
     eSystem_Norm
+    eParam_SpanCykler
+    eParam_Fatigue_Method
+    eParam_Fatigue_Lambdac
+    eParam_Fatigue_Lambdas_span
+    eParam_Fatigue_Lambdas_support
+    eParam_Bygel_Bockningsradie
+    eParam_Bygel_Reduktion
+    eParam_All_support_intermediate
+    eArmering_Inlagd_Skjuvning_rad_Antal
+    eArmering_Inlagd_Skjuvning_rad_kol_Littera
+    eArmering_Inlagd_Skjuvning_rad_kol_eRef
+    eArmering_Inlagd_Skjuvning_rad_kol_xRef
+    eArmering_Inlagd_Skjuvning_rad_kol_xBeg
+    eArmering_Inlagd_Skjuvning_rad_kol_xEnd
+    eArmering_Inlagd_Skjuvning_rad_kol_Area
+    eArmering_Inlagd_Skjuvning_rad_kol_diam
+    eArmering_Inlagd_Skjuvning_rad_kol_Beta
+    eArmering_Inlagd_Skjuvning_rad_kol_Teta
+    eArmering_Inlagd_Skjuvning_rad_kol_Skar
+    ecdb_Reinforcement_count
 End Enum
 ''' <summary>
 ''' Friend, so visible only inside this assembly.

@@ -29,4 +29,13 @@ Public Class clsFlyttal
         Modifierad = m_bModifierad
         m_bModifierad = False
     End Function
+
+    ''' <summary>
+    ''' Gives a decimal comma or point as the current culture's separator, so "1200,0" reads as
+    ''' 1200 whatever the machine's culture.
+    ''' </summary>
+    Public Shared Function Normalized(text As String) As String
+        Dim sep As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+        Return text.Trim().Replace(",", sep).Replace(".", sep)
+    End Function
 End Class

@@ -36,14 +36,12 @@ Public Class clsReadCsvValues
     End Sub
 
     ''' <summary>
-    ''' The text of column col in the current row, Nothing when the header lacks it. A decimal
-    ''' comma or point is given as the current culture's separator, so "1200,0" reads as 1200
-    ''' whatever the machine's culture.
+    ''' The text of column col in the current row (see clsFlyttal.Normalized), Nothing when the
+    ''' header lacks it.
     ''' </summary>
     Public Function GetColValue(ByVal col As Integer) As String
         Dim pos As Integer = m_ColPos(col)
         If pos < 0 Or pos >= m_Values.Length Then Return Nothing
-        Dim sep As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
-        Return m_Values(pos).Trim().Replace(",", sep).Replace(".", sep)
+        Return clsFlyttal.Normalized(m_Values(pos))
     End Function
 End Class

@@ -4,6 +4,8 @@
 Public Class clsSectionShearForce_bas
     Public Enum enumType
         ULSShear
+        ClassA_Shear
+        ClassB_Shear
     End Enum
     Public Property Type As enumType = enumType.ULSShear
 

@@ -1,10 +1,11 @@
 Public Class clsfrm
     Public Shared bWindowsform As Boolean
-
     ''' <summary>
-    ''' Always returns Sv, so the dialogs show the Swedish filters.
+    ''' Sv until the program sets its language.
     ''' </summary>
+    Public Shared Language As enumLanguage = enumLanguage.Sv
+
     Public Shared Function CurrentLanguage() As enumLanguage
-        Return enumLanguage.Sv
+        Return Language
     End Function
 End Class

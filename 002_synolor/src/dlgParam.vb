@@ -174,7 +174,7 @@ Public Class dlgParam
     Private Sub skriv()
         edtkt.Text = synolorApp.Construction.Parametrar.kt.txt
         cmbMethod.Text = synolorApp.Construction.Fatigue.Method.text
-        edtSpanCykler.Text = synolorApp.Construction.Fatigue.SpanCykler.txt
+        edtSpanCykler.Text = synolorApp.Construction.Fatigue.SpanCykler.txtbase
         edtwkmaxok.Text = synolorApp.Construction.Parametrar.wkmaxOk.txtmm
         edtwkmaxuk.Text = synolorApp.Construction.Parametrar.wkmaxUk.txtmm
         edtZetaOk.Text = synolorApp.Construction.Parametrar.ZetaOk.txt

@@ -1,0 +1,14 @@
+''' <summary>
+''' The parts of the report that Print selection chooses.
+''' </summary>
+Partial Public Class clsReportstd
+    Public Property IncludeULSBending As Boolean = True
+    Public Property IncludeULSShear As Boolean = True
+    Public Property IncludeSLSBending As Boolean = True
+    Public Property IncludeSLSCrackControl As Boolean = True
+    Public Property IncludeFatigue As Boolean = True
+    ''' <summary>
+    ''' Number of sections printed between two supports; 0 prints all.
+    ''' </summary>
+    Public Antalsnitt As New clsFlyttal(0, MaxAntalSnitt, "##0", 0)
+End Class

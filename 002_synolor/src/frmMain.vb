@@ -1,0 +1,72 @@
+''' <summary>
+''' The design window. Its commands call the model and the dialogs.
+''' </summary>
+Public Class frmMain
+    Public Property ReadSectionForces As Boolean
+
+    Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        If ReadSectionForces Then
+            With synolorApp.Construction.ReadBrigadeFile
+                .Read(synolorApp.Construction.Geometry)
+                lblStatus.Text = .FileName & " : " & clsLines.Count() & " lines"
+            End With
+        End If
+    End Sub
+
+    Private Sub mnuOpen_Click(sender As Object, e As EventArgs) Handles mnuOpen.Click
+        synolorApp.OpenInputfile()
+    End Sub
+    Private Sub mnuSave_Click(sender As Object, e As EventArgs) Handles mnuSave.Click
+        synolorApp.SaveInputfile()
+    End Sub
+    Private Sub mnuSaveAs_Click(sender As Object, e As EventArgs) Handles mnuSaveAs.Click
+        synolorApp.SaveAsInputfile()
+    End Sub
+    Private Sub mnuWriteBrigade_Click(sender As Object, e As EventArgs) Handles mnuWriteBrigade.Click
+        Dim path As String = synolorApp.GetFileNameForSave("Write BRIGADE file", "BRIGADE files (*.xml)|*.xml")
+        If path <> Nothing Then synolorApp.Construction.ReadBrigadeFile.Write(path)
+    End Sub
+    Private Sub mnuReadStirrups_Click(sender As Object, e As EventArgs) Handles mnuReadStirrups.Click
+        Dim path As String = synolorApp.GetReadFileName("Stirrup ranges", "CSV files (*.csv)|*.csv")
+        If path <> Nothing Then synolorApp.Construction.CurrentReinforcment.AsShear.Data.GetValuesFromCsvFile(path)
+    End Sub
+    Private Sub mnuExit_Click(sender As Object, e As EventArgs) Handles mnuExit.Click
+        Close()
+    End Sub
+
+    ''' <summary>
+    ''' Next goes on to the calculation, Back and closing return to the window.
+    ''' </summary>
+    Private Sub mnuParameters_Click(sender As Object, e As EventArgs) Handles mnuParameters.Click
+        Using dlg As New dlgParam
+            dlg.ShowFatigue = synolorApp.Construction.Fatigue.PermBending.Valid()
+            dlg.ShowDialog(Me)
+            If dlg.Status = enumDialogStatus.eNext Then Calculate()
+        End Using
+    End Sub
+    Private Sub mnuPrintSelection_Click(sender As Object, e As EventArgs) Handles mnuPrintSelection.Click
+        Using dlg As New dlgUtskriftsVal
+            dlg.ShowDialog(Me)
+        End Using
+    End Sub
+    Private Sub mnuCalculate_Click(sender As Object, e As EventArgs) Handles mnuCalculate.Click
+        Calculate()
+    End Sub
+    Private Sub Calculate()
+        synolorApp.Construction.CheckModifierad(True)
+    End Sub
+    Private Sub mnuReport_Click(sender As Object, e As EventArgs) Handles mnuReport.Click
+    End Sub
+
+    Private Sub mnuAbout_Click(sender As Object, e As EventArgs) Handles mnuAbout.Click
+        Dim text As String = Nothing
+        Dim row As String = Nothing
+        Dim heading As Boolean
+        Dim r As Integer = 0
+        While synolorApp.GetAboutText(r, row, heading)
+            text &= If(heading, vbCrLf & row.ToUpper(), row) & vbCrLf
+            r += 1
+        End While
+        MsgBox(text, MsgBoxStyle.Information, Application.ProductName)
+    End Sub
+End Class
