@@ -74,6 +74,26 @@ Public MustInherit Class clsConcreteDesigner_bas
     End Sub
 
     ''' <summary>
+    ''' Makes one reinforcement over every line of the model, with the most sections of a line, and
+    ''' makes it the current one.
+    ''' </summary>
+    Public Sub AddReinforcment()
+        Dim reinf As New clsReinforcment
+        With reinf.Lines
+            .All.AddRange(clsLines.Lines)
+            .Fatigue.AddRange(clsLines.Lines)
+            .ULSShear.AddRange(clsLines.Lines)
+            .SLSBending.AddRange(clsLines.Lines)
+        End With
+        For Each line As Integer In clsLines.Lines
+            reinf.NoOfSections = Math.Max(reinf.NoOfSections, Geometry.path.Count(line))
+        Next
+        ListOfReinforcement.Add(reinf)
+        CurrentReinforcment = reinf
+        CurrentReinforcmentid = ListOfReinforcement.Count - 1
+    End Sub
+
+    ''' <summary>
     ''' Sets the program's language from the culture that Language.ChangeLanguage set.
     ''' </summary>
     Public Sub SetLanguage()

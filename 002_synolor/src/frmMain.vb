@@ -8,6 +8,7 @@ Public Class frmMain
         If ReadSectionForces Then
             With synolorApp.Construction.ReadBrigadeFile
                 .Read(synolorApp.Construction.Geometry)
+                synolorApp.Construction.AddReinforcment()
                 lblStatus.Text = .FileName & " : " & clsLines.Count() & " lines"
             End With
         End If
