@@ -25,7 +25,8 @@ Partial Public Class clsFlyttal
             Return Format(num, FormatTal)
         End Get
         Set(value As String)
-            num = Tal(value)
+            Dim value1 As Single
+            If TryTal(value, value1) Then num = value1
         End Set
     End Property
     Public ReadOnly Property txtmm As String
@@ -38,7 +39,8 @@ Partial Public Class clsFlyttal
             Return Format(num * 10 ^ base, FormatTal)
         End Get
         Set(value As String)
-            num = Tal(value) / 10 ^ base
+            Dim value1 As Single
+            If TryTal(value, value1) Then num = CSng(value1 / 10 ^ base)
         End Set
     End Property
 
@@ -55,14 +57,14 @@ Partial Public Class clsFlyttal
         Return txtmm
     End Function
     Public Function Validatebase(text As String, ByRef Cancel As Boolean) As String
-        Cancel = Not Validated(text, CSng(10 ^ base))
+        Cancel = Not Validated(text, 10 ^ base)
         Return txtbase
     End Function
 
-    Private Function Validated(text As String, scale As Single) As Boolean
+    Private Function Validated(text As String, scale As Double) As Boolean
         Dim value As Single
-        If Single.TryParse(Normalized(text), Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, value) Then
-            value = value / scale
+        If TryTal(text, value) Then
+            value = CSng(value / scale)
             If value >= MinTal And value <= MaxTal Then
                 num = value
                 Return True
@@ -72,7 +74,10 @@ Partial Public Class clsFlyttal
                MsgBoxStyle.Exclamation, Application.ProductName)
         Return False
     End Function
-    Private Shared Function Tal(text As String) As Single
-        Return Single.Parse(Normalized(text), Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture)
+    ''' <summary>
+    ''' Reads text with a decimal comma or point; False when it is no number.
+    ''' </summary>
+    Private Shared Function TryTal(text As String, ByRef value As Single) As Boolean
+        Return Single.TryParse(Normalized(text), Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, value)
     End Function
 End Class
