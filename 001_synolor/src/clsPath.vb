@@ -19,6 +19,7 @@ Public Class clsPath
         Protected Structure TvarsnittBufferValue
             Dim Node As String
             Dim scrd As Single
+            Dim scrd2 As Single
             Dim hok As Single
             Dim huk As Single
             Dim bw As Single

@@ -80,8 +80,14 @@ Public Structure structNodeCoupling
     Public Element2 As String
     Public TimesReferencedInElement As Integer
 End Structure
+''' <summary>
+''' The element at an outer node and that element's direction, a unit vector in global X, Y and Z.
+''' </summary>
 Public Structure StructNodeDirection
     Public Element As String
+    Public XDir As Single
+    Public YDir As Single
+    Public ZDir As Single
 End Structure
 Public Structure typeSectionGeometry
     Public h As Single

@@ -1,8 +1,46 @@
 Partial Public Class clsPath
+    ''' <summary>
+    ''' Saves one section of a line read from a BRIGADE file: coord1 is its position along the line
+    ''' (scrd) and coord2 the other plane coordinate. The height h is both the top and the bottom
+    ''' height, and NEd acts at -h/2.
+    ''' </summary>
     Public Sub Add(line As Integer, section As Integer, node As String, coord1 As Single, coord2 As Single, h As Single, bw As Single, Support As Boolean)
+        DataAccess(line, section, node, coord1, coord2, h, h, bw, -h / 2, Support, "SAVE")
     End Sub
+    ''' <summary>
+    ''' "LOAD" and "SAVE" of a section with both plane coordinates: a = scrd, b = the second
+    ''' coordinate, c = top height, h = bottom height, t = NEd eccentricity. LOAD of a missing
+    ''' section and any other command return False and change nothing.
+    ''' </summary>
     Public Function DataAccess(ByRef Line As Integer, ByRef Section As Integer, ByRef node As String, ByRef a As Single, ByRef b As Single, ByRef c As Single,
                                ByRef h As Single, ByRef bw As Single, ByRef t As Single, ByRef Support As Boolean, ByRef COMND As String) As Boolean
+        Dim key As SectionKey
+        key.Line = Line
+        key.Section = Section
+        Dim v As TvarsnittBufferValue
+        If COMND = "LOAD" Then
+            If Not Lista.TryGetValue(key, v) Then Return False
+            node = v.Node
+            a = v.scrd
+            b = v.scrd2
+            c = v.hok
+            h = v.huk
+            bw = v.bw
+            t = v.Nexc
+            Support = v.Support
+            Return True
+        End If
+        If COMND <> "SAVE" Then Return False
+        v.Node = node
+        v.scrd = a
+        v.scrd2 = b
+        v.hok = c
+        v.huk = h
+        v.bw = bw
+        v.Nexc = t
+        v.Support = Support
+        save(key, v)
+        Return True
     End Function
     Public Sub GetMatt(line As Integer, section As Integer, e As enumEnvelope, ByRef Slut As Single, ByRef Teta As Single(), ByRef VEd0max As Single)
     End Sub
