@@ -101,6 +101,29 @@ Public Enum enumInPar
     eArmering_Inlagd_Skjuvning_rad_kol_Teta
     eArmering_Inlagd_Skjuvning_rad_kol_Skar
     ecdb_Reinforcement_count
+    eParam_kt
+    eParam_wkmaxOk
+    eParam_wkmaxUk
+    eParam_ZetaOk
+    eParam_ZetaUk
+    eParam_BetaBygel
+    eParam_Teta
+    eParam_SkarPerBygel
+    eParam_Betong_Al
+    eParam_Betong_lbrqd
+    eParam_SLSCrackWidth_Fieff
+    eParam_SLSCrackControl_Fieff
+    eParam_Classification_Calc
+    eParam_Classification_ARef
+    eParam_Classification_BRef
+    eParam_Classification_ANew_bending
+    eParam_Classification_BNew_bending
+    eParam_Report_IncludeULSBending
+    eParam_Report_IncludeULSShear
+    eParam_Report_IncludeSLSBending
+    eParam_Report_IncludeSLSCrackControl
+    eParam_Report_IncludeFatigue
+    eParam_Report_Antalsnitt
 End Enum
 ''' <summary>
 ''' Friend, so visible only inside this assembly.

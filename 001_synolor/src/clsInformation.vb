@@ -33,8 +33,20 @@ Public Class clsInformation
         End Get
     End Property
 
+    ''' <summary>
+    ''' Takes the project data from the input values (eId_* members) of the program that has them.
+    ''' </summary>
     Public Sub GetIndataParam()
+        GetIndataParamId()
     End Sub
+    ''' <summary>
+    ''' Puts the project data into the input values (eId_* members) in the program that has them.
+    ''' </summary>
     Public Sub SetIndataParam()
+        SetIndataParamId()
+    End Sub
+    Partial Private Sub GetIndataParamId()
+    End Sub
+    Partial Private Sub SetIndataParamId()
     End Sub
 End Class

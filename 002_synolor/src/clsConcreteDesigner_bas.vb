@@ -107,7 +107,25 @@ Public MustInherit Class clsConcreteDesigner_bas
     Public Sub GetIndataParam()
         GetIndataParamStd()
     End Sub
+    ''' <summary>
+    ''' Takes the values the user sets from InputParam; a reinforcement is added for each one in the
+    ''' file beyond those the model has, and each takes its stirrup ranges. The ULS section forces
+    ''' are read only while their SetAndGetIndataParam is on.
+    ''' </summary>
     Protected Overridable Sub GetIndataParamStd()
+        BetongMaterial.GetIndataParam()
+        Parametrar.GetIndataParam()
+        SLSCrackWidth.GetIndataParam()
+        SLSCrackControl.GetIndataParam()
+        Classification.GetIndataParam()
+        Reportstd.GetIndataParam()
+        If ULSBending.Force.SetAndGetIndataParam Then ULSBending.Force.GetIndataParam()
+        For i As Integer = ListOfReinforcement.Count To synolorApp.InputParam.GetIndataParamInteger(enumInPar.ecdb_Reinforcement_count) - 1
+            AddReinforcment()
+        Next
+        For Each reinf As clsReinforcment In ListOfReinforcement
+            reinf.GetIndataParam()
+        Next
     End Sub
 
     Public Function ForceReductionCheck() As Boolean

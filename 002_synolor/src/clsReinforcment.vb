@@ -14,10 +14,21 @@ Public Class clsReinforcment
 
     Public Sub GenAsBending()
     End Sub
+    ''' <summary>
+    ''' Writes the stirrup ranges under the reinforcement's place in the model's list.
+    ''' </summary>
     Public Sub SetIndataParam()
+        AsShear.Data.SetIndataParam(synolorApp.Construction.ListOfReinforcement.IndexOf(Me))
     End Sub
+    ''' <summary>
+    ''' True once after the stirrup ranges have been changed.
+    ''' </summary>
     Public Function Modifierad() As Boolean
+        Return AsShear.Data.Modifierad()
     End Function
+    Public Sub GetIndataParam()
+        AsShear.Data.GetIndataParam(synolorApp.Construction.ListOfReinforcement.IndexOf(Me))
+    End Sub
 End Class
 
 Public Class clsAsBending

@@ -5,6 +5,7 @@ Public Class frmMain
     Public Property ReadSectionForces As Boolean
 
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        AddHandler synolorApp.SaveEvent, AddressOf synolorApp_SaveEvent
         If ReadSectionForces Then
             With synolorApp.Construction.ReadBrigadeFile
                 .Read(synolorApp.Construction.Geometry)
@@ -29,7 +30,11 @@ Public Class frmMain
     End Sub
     Private Sub mnuReadStirrups_Click(sender As Object, e As EventArgs) Handles mnuReadStirrups.Click
         Dim path As String = synolorApp.GetReadFileName("Stirrup ranges", "CSV files (*.csv)|*.csv")
-        If path <> Nothing Then synolorApp.Construction.CurrentReinforcment.AsShear.Data.GetValuesFromCsvFile(path)
+        If path = Nothing Then Exit Sub
+        ' The ranges belong to the current reinforcement; without one (no BRIGADE file read) one is
+        ' made, as after a read.
+        If synolorApp.Construction.CurrentReinforcment Is Nothing Then synolorApp.Construction.AddReinforcment()
+        synolorApp.Construction.CurrentReinforcment.AsShear.Data.GetValuesFromCsvFile(path)
     End Sub
     Private Sub mnuExit_Click(sender As Object, e As EventArgs) Handles mnuExit.Click
         Close()
@@ -69,5 +74,27 @@ Public Class frmMain
             r += 1
         End While
         MsgBox(text, MsgBoxStyle.Information, Application.ProductName)
+    End Sub
+
+    ''' <summary>
+    ''' Save and Save as raise SaveEvent before they write: the values the user sets, the section
+    ''' forces (while their SetAndGetIndataParam is on) and each reinforcement's stirrup ranges go
+    ''' into InputParam, also when no BRIGADE file was read and no reinforcement exists.
+    ''' </summary>
+    Private Sub synolorApp_SaveEvent()
+        With synolorApp.Construction
+            .BetongMaterial.SetIndataParam()
+            .Parametrar.SetIndataParam()
+            .SLSCrackWidth.SetIndataParam()
+            .SLSCrackControl.SetIndataParam()
+            .Fatigue.SetIndataParam()
+            .Classification.SetIndataParam()
+            .Reportstd.SetIndataParam()
+            .ULSBending.Force.SetIndataParam()
+            For Each reinf As clsReinforcment In .ListOfReinforcement
+                reinf.SetIndataParam()
+            Next
+            synolorApp.InputParam.SetIndataParamInteger(enumInPar.ecdb_Reinforcement_count, .ListOfReinforcement.Count)
+        End With
     End Sub
 End Class
