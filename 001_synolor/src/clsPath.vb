@@ -76,9 +76,18 @@ Public Class clsPath
         Return ct
         End Function
 
+    ''' <summary>
+    ''' The section's coordinate along the line, 0 when the section is missing.
+    ''' </summary>
     Public Function GetScrd(iLine As Integer, iSection As Integer) As Single
-
-
+        Dim v As TvarsnittBufferValue
+        Dim key As SectionKey
+        key = Nothing
+        key.Line = iLine
+        key.Section = iSection
+        v = Nothing
+        If Lista.TryGetValue(key, v) Then Return v.scrd
+        Return 0
     End Function
 
 

@@ -110,8 +110,21 @@ Public MustInherit Class clsConcreteDesigner_bas
     Protected Overridable Sub GetIndataParamStd()
     End Sub
 
+    ''' <summary>
+    ''' Makes the support moment reduction per section that clsSectionForce_bas.GetDimMd reads. No
+    ''' input sets a reduction, so the index is empty; True when it was made anew.
+    ''' </summary>
     Public Function ForceReductionCheck() As Boolean
+        If clsForceReduction.IndexMEdRed IsNot Nothing Then Return False
+        clsForceReduction.IndexMEdRed = New Dictionary(Of Object, Object)
+        Return True
     End Function
+    ''' <summary>
+    ''' Gives the stirrups the strut angle of Parametrar and the bar diameter of the current
+    ''' reinforcement's stirrup ranges.
+    ''' </summary>
     Public Sub SetCommonCalcParameters()
+        Stirrup.TetaDeg = Parametrar.Teta.num
+        Stirrup.Diameter = CurrentReinforcment.AsShear.Data.Diameter.num
     End Sub
 End Class

@@ -15,11 +15,46 @@ Public Class clsConcreteMaterial
     End Function
 End Class
 
+''' <summary>
+''' The program's plain material defaults, in MPa and m: concrete C35/45, steel B500 with Es 200 GPa,
+''' bar centres 50 mm inside each face. The EC2 strengths follow from them (alpha cc 1, gamma c 1.5,
+''' gamma s 1.15).
+''' </summary>
 Public Class clsConcrete
+    Public fck As Single = 35
+    Public fyk As Single = 500
+    Public Es As Single = 200000
+    Public Cover As Single = 0.05
+
+    Public Function fcd() As Single
+        Return fck / 1.5!
+    End Function
+    Public Function fyd() As Single
+        Return fyk / 1.15!
+    End Function
+    Public Function fctm() As Single
+        Return CSng(0.3 * fck ^ (2 / 3))
+    End Function
+    Public Function Ecm() As Single
+        Return CSng(22000 * ((fck + 8) / 10) ^ 0.3)
+    End Function
+    ''' <summary>
+    ''' fcd,fat = k1 * beta cc * fcd * (1 - fck/250) with k1 0.85 and beta cc 1 (EC2 6.76): 17.06 for
+    ''' C35/45.
+    ''' </summary>
     Public Function fcdfat() As Single
+        Return 0.85! * 1 * fcd() * (1 - fck / 250)
     End Function
+    ''' <summary>
+    ''' The strut strength fcdw,fat = nu * fcd,fat (EC2 6.8.7(4)).
+    ''' </summary>
     Public Function fcdwfat() As Single
+        Return ny() * fcdfat()
     End Function
+    ''' <summary>
+    ''' nu = 0.6 * (1 - fck/250) (EC2 6.6N).
+    ''' </summary>
     Public Function ny() As Single
+        Return 0.6! * (1 - fck / 250)
     End Function
 End Class

@@ -5,9 +5,36 @@ Partial Public Class clsPath
                                ByRef h As Single, ByRef bw As Single, ByRef t As Single, ByRef Support As Boolean, ByRef COMND As String) As Boolean
     End Function
     Public Sub GetMatt(line As Integer, section As Integer, e As enumEnvelope, ByRef Slut As Single, ByRef Teta As Single(), ByRef VEd0max As Single)
+        ' For FatShear: Teta(1) the section height (hok for the min envelope, huk for max) and
+        ' Teta(2) VRd,max of the section with its bars Cover inside the face. Slut and VEd0max are
+        ' not set.
+        Dim v As TvarsnittBufferValue = Value(line, section)
+        Teta(1) = If(e = enumEnvelope.min, v.hok, v.huk)
+        Teta(2) = synolorApp.Construction.ULSShear.VRdmax(v.bw, Teta(1) - synolorApp.Construction.BetongMaterial.Betong.Cover)
     End Sub
+    ''' <summary>
+    ''' The height for the envelope (hok for min, huk for max) and the depth en = Nexc at which NEd
+    ''' acts, negative below the top face.
+    ''' </summary>
     Public Sub GetMatt(line As Integer, section As Integer, e As enumEnvelope, ByRef geom As typeSectionGeometry)
+        Dim v As TvarsnittBufferValue = Value(line, section)
+        geom.h = If(e = enumEnvelope.min, v.hok, v.huk)
+        geom.en = v.Nexc
     End Sub
     Public Sub Load(line As Integer, section As Integer, ByRef scrd As Single, ByRef Support As Boolean)
+        Dim v As TvarsnittBufferValue = Value(line, section)
+        scrd = v.scrd
+        Support = v.Support
     End Sub
+
+    ''' <summary>
+    ''' A section's buffered values, all zero when it is missing.
+    ''' </summary>
+    Private Function Value(line As Integer, section As Integer) As TvarsnittBufferValue
+        Dim key As SectionKey
+        key.Line = line
+        key.Section = section
+        Value = Nothing
+        Lista.TryGetValue(key, Value)
+    End Function
 End Class

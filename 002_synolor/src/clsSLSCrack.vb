@@ -1,3 +1,4 @@
+' Stand-in: nothing in the program reads what crack width and crack control would compute, so their Calc does nothing.
 Public Class clsSLSCrackWidth
     Public Force As New clsSectionForce_bas(clsSectionForce_bas.enumType.SLSCrackWidth)
     Public Fieff As New clsFlyttal(0, 5, "0.00", 1)
