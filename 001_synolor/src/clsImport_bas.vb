@@ -290,36 +290,100 @@ End Function
 End Class
 Public Class clscaeDocument
     ''' <summary>
-    ''' Always reports 0 errors, boxed as Object.
+    ''' The report text, one string a row.
+    ''' </summary>
+    Protected m_Rows As New List(Of String)
+    Protected m_bTable As Boolean
+    ''' <summary>
+    ''' Set by BeginTable and by a new page inside a table; PrintHeading reports it once.
+    ''' </summary>
+    Protected m_bHeading As Boolean
+
+    ''' <summary>
+    ''' True when the open table's column headings are due: at its first row and after a new page.
     ''' </summary>
     Function PrintHeading() As Object
-        Dim iErrors As Integer
-        iErrors = 0
-        Return iErrors
+        PrintHeading = m_bHeading
+        m_bHeading = False
     End Function
     Sub AddRows(ByVal i As Integer)
-
+        For r As Integer = 1 To i
+            AddText("")
+        Next
     End Sub
     Sub AddText(ByVal sz As String)
-
+        m_Rows.Add(If(sz, ""))
     End Sub
+    ''' <summary>
+    ''' Writes one row from the format codes, taking the values in turn from Arguments, or from the
+    ''' one array passed as its only element. A: text; Iw: integer right-aligned in w columns; Fw.d:
+    ''' fixed with d decimals in w columns; nX: n spaces; Tc: go to column c (from 1) and write over
+    ''' what is there. A count before A, I or F repeats it (2F7.2 is F7.2,F7.2). Numbers use a
+    ''' decimal point in every culture; a number wider than w takes the room it needs.
+    ''' </summary>
     Sub AddWrite(ByVal szFormat() As String, ByVal ParamArray Arguments() As Object)
-
+        Dim Values As IList = Arguments
+        If Arguments.Length = 1 AndAlso TypeOf Arguments(0) Is Array Then Values = CType(Arguments(0), IList)
+        Dim szRow As String = ""
+        Dim iPos As Integer = 0
+        Dim iValue As Integer = 0
+        For Each szCode As String In szFormat
+            Dim m = System.Text.RegularExpressions.Regex.Match(szCode, "^(\d*)([AIFXT])(\d*)\.?(\d*)$")
+            Dim iCount As Integer = If(m.Groups(1).Value = "", 1, CInt(m.Groups(1).Value))
+            Select Case m.Groups(2).Value
+                Case "X"
+                    iPos += iCount
+                Case "T"
+                    iPos = CInt(m.Groups(3).Value) - 1
+                Case Else
+                    For r As Integer = 1 To iCount
+                        Dim sz As String
+                        If m.Groups(2).Value = "A" Then
+                            sz = CStr(Values(iValue))
+                        ElseIf m.Groups(2).Value = "I" Then
+                            sz = Format_Heltal(CInt(Values(iValue)), CInt(m.Groups(3).Value))
+                        Else
+                            sz = Format_Flyttal(CSng(Values(iValue)), CInt(m.Groups(3).Value), CInt(m.Groups(4).Value))
+                        End If
+                        iValue += 1
+                        szRow = szRow.PadRight(iPos)
+                        szRow = szRow.Substring(0, iPos) & sz & If(szRow.Length > iPos + sz.Length, szRow.Substring(iPos + sz.Length), "")
+                        iPos += sz.Length
+                    Next
+            End Select
+        Next
+        AddText(szRow)
     End Sub
+    ''' <summary>
+    ''' A heading: the text on a row, underlined.
+    ''' </summary>
     Sub AddRub(ByVal sz As String)
-
+        AddText(sz)
+        AddText(New String("="c, Len(sz)))
     End Sub
+    ''' <summary>
+    ''' Starts a table: its column headings are due at its first row.
+    ''' </summary>
     Sub BeginTable(Optional ByVal i As Integer = 0)
-
+        m_bTable = True
+        m_bHeading = True
     End Sub
     Sub EndTable()
-
+        m_bTable = False
+        m_bHeading = False
     End Sub
+    ''' <summary>
+    ''' iTal right-aligned in w columns, e.g. 12 in 6 gives "    12".
+    ''' </summary>
     Function Format_Heltal(ByVal iTal As Integer, ByVal w As Integer) As String
-        Return Nothing
+        Return iTal.ToString(Globalization.CultureInfo.InvariantCulture).PadLeft(w)
     End Function
+    ''' <summary>
+    ''' iTal with d decimals and a decimal point, right-aligned in w columns, e.g. -12.34 with w 9, d 1
+    ''' gives "    -12.3".
+    ''' </summary>
     Function Format_Flyttal(ByVal iTal As Single, ByVal w As Integer, ByVal d As Integer) As String
-        Return Nothing
+        Return iTal.ToString("F" & d, Globalization.CultureInfo.InvariantCulture).PadLeft(w)
     End Function
 
     Function Dispose() As Boolean

@@ -11,4 +11,7 @@ Partial Public Class clsReportstd
     ''' Number of sections printed between two supports; 0 prints all.
     ''' </summary>
     Public Antalsnitt As New clsFlyttal(0, MaxAntalSnitt, "##0", 0)
+    Private Sub GetAntalsnitt(ByRef n As Integer)
+        n = CInt(Antalsnitt.num)
+    End Sub
 End Class

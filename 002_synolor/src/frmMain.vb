@@ -56,7 +56,32 @@ Public Class frmMain
     Private Sub Calculate()
         synolorApp.Construction.CheckModifierad(True)
     End Sub
+    ''' <summary>
+    ''' Writes the parts chosen in Print selection for the current reinforcement's lines and shows
+    ''' them; without a reinforcement there is nothing to report.
+    ''' </summary>
     Private Sub mnuReport_Click(sender As Object, e As EventArgs) Handles mnuReport.Click
+        synolorApp.Doc.Clear()
+        With synolorApp.Construction
+            If .CurrentReinforcment IsNot Nothing Then
+                Dim lines As clsLines = .CurrentReinforcment.Lines
+                If .Reportstd.IncludeULSBending Then Report(.ULSBending.Force, lines.All)
+                If .Reportstd.IncludeSLSBending Then Report(.SLSCrackWidth.Force, lines.SLSBending)
+                If .Reportstd.IncludeSLSCrackControl Then Report(.SLSCrackControl.Force, lines.SLSBending)
+                If .Reportstd.IncludeFatigue Then
+                    .Fatigue.Report(lines.Fatigue, .CurrentReinforcment.NoOfSections)
+                    .Fatigue.Result(lines.Fatigue, .CurrentReinforcment.NoOfSections, .DimConcreteFatigue.Concrete.fcdfat, .Stirrup)
+                End If
+            End If
+        End With
+        txtReport.Text = synolorApp.Doc.Text
+    End Sub
+    ''' <summary>
+    ''' A section-force table headed by the force's own description.
+    ''' </summary>
+    Private Shared Sub Report(force As clsSectionForce_bas, lines As List(Of Integer))
+        force.RubReport = force.Desc()
+        force.Report(lines)
     End Sub
 
     Private Sub mnuAbout_Click(sender As Object, e As EventArgs) Handles mnuAbout.Click
