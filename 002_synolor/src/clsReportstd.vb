@@ -32,4 +32,7 @@ Partial Public Class clsReportstd
         IncludeFatigue = synolorApp.InputParam.GetIndataParamText(enumInPar.eParam_Report_IncludeFatigue) = "J"
         Antalsnitt.num = synolorApp.InputParam.GetIndataParamSingle(enumInPar.eParam_Report_Antalsnitt)
     End Sub
+    Private Sub GetAntalsnitt(ByRef n As Integer)
+        n = CInt(Antalsnitt.num)
+    End Sub
 End Class
