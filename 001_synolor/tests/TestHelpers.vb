@@ -1,5 +1,6 @@
 ''' <summary>
-''' Closes the message box that the code under test shows and gives its caption.
+''' Closes the message box (or any other modal window) that the code under test shows and gives
+''' its caption.
 ''' </summary>
 Module TestHelpers
     Function MessageCaption(action As Action) As String
@@ -8,7 +9,7 @@ Module TestHelpers
         AddHandler t.Tick,
             Sub()
                 For Each f As Form In Application.OpenForms
-                    If f.GetType().Name.Contains("MessageBox") Then
+                    If f.Modal Then
                         caption = f.Text
                         f.Close()
                         Exit For

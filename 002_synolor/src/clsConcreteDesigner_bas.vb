@@ -139,10 +139,13 @@ Public MustInherit Class clsConcreteDesigner_bas
     End Function
     ''' <summary>
     ''' Gives the stirrups the strut angle of Parametrar and the bar diameter of the current
-    ''' reinforcement's stirrup ranges.
+    ''' reinforcement's last stirrup range, as a read stirrup file or an opened input file holds it.
     ''' </summary>
     Public Sub SetCommonCalcParameters()
         Stirrup.TetaDeg = Parametrar.Teta.num
-        Stirrup.Diameter = CurrentReinforcment.AsShear.Data.Diameter.num
+        With CurrentReinforcment.AsShear.Data
+            If .count() > 0 Then .Load(.count() - 1)
+            Stirrup.Diameter = .Diameter.num
+        End With
     End Sub
 End Class

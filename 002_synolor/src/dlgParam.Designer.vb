@@ -423,6 +423,7 @@ Partial Class dlgParam
         '
         resources.ApplyResources(Me.btnBacka, "btnBacka")
         Me.btnBacka.BackColor = System.Drawing.SystemColors.Control
+        Me.btnBacka.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnBacka.ForeColor = System.Drawing.SystemColors.ControlText
         Me.btnBacka.Name = "btnBacka"
         Me.btnBacka.UseVisualStyleBackColor = True

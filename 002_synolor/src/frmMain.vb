@@ -6,7 +6,7 @@ Public Class frmMain
 
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         AddHandler synolorApp.SaveEvent, AddressOf synolorApp_SaveEvent
-        If ReadSectionForces Then
+        If ReadSectionForces AndAlso BrigadeFileFound() Then
             With synolorApp.Construction.ReadBrigadeFile
                 .Read(synolorApp.Construction.Geometry)
                 synolorApp.Construction.AddReinforcment()
@@ -25,9 +25,21 @@ Public Class frmMain
         synolorApp.SaveAsInputfile()
     End Sub
     Private Sub mnuWriteBrigade_Click(sender As Object, e As EventArgs) Handles mnuWriteBrigade.Click
+        If Not BrigadeFileFound() Then Exit Sub
         Dim path As String = synolorApp.GetFileNameForSave("Write BRIGADE file", "BRIGADE files (*.xml)|*.xml")
         If path <> Nothing Then synolorApp.Construction.ReadBrigadeFile.Write(path)
     End Sub
+    ''' <summary>
+    ''' Read and Write BRIGADE file both read the file given at the start; when it is not there a
+    ''' message names it and nothing is read or written.
+    ''' </summary>
+    Private Shared Function BrigadeFileFound() As Boolean
+        With synolorApp.Construction.ReadBrigadeFile
+            If .FileExists() Then Return True
+            MsgBox(.FileName & vbNewLine & "File not found", MsgBoxStyle.Critical, Application.ProductName)
+        End With
+        Return False
+    End Function
     Private Sub mnuReadStirrups_Click(sender As Object, e As EventArgs) Handles mnuReadStirrups.Click
         Dim path As String = synolorApp.GetReadFileName("Stirrup ranges", "CSV files (*.csv)|*.csv")
         If path = Nothing Then Exit Sub

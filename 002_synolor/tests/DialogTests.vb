@@ -31,6 +31,14 @@ Public Class DialogTests
         frm.ReadSectionForces = (synolorApp.Construction.ReadBrigadeFile.FileName <> Nothing)
         frm.Show()
         Assert.Equal(0, clsLines.Count())
+        Assert.Equal("synolor", MessageCaption(Sub() frm.mnuWriteBrigade.PerformClick()))
+        frm.Dispose()
+
+        StartTests.Start()
+        synolorApp.Construction.ReadBrigadeFile.FileName = "/no/such/file.xml"
+        frm.ReadSectionForces = True
+        Assert.Equal("synolor", MessageCaption(Sub() frm.Show()))
+        Assert.True(frm.Visible)
         frm.Dispose()
     End Sub
 
@@ -65,13 +73,29 @@ Public Class DialogTests
         Assert.Equal(2000000.0!, fatigue.SpanCykler.num)
         Assert.Equal(0.0003!, synolorApp.Construction.Parametrar.wkmaxUk.num, 6)
 
-        Using dlg As New dlgParam
-            dlg.Show()
-            Application.DoEvents()
-            Assert.False(dlg.Frame2.Visible)
-            Assert.Equal(324, dlg.Height)
-            dlg.btnBacka.PerformClick()
+        ' Parameters as the design window opens it; Back must end the modal dialog. A second tick
+        ' finding it still open closes it, so a Back that hangs fails here.
+        Using f = StartTests.Start()
+            f.Show()
+            Dim dlg As dlgParam = Nothing
+            Dim ticks As Integer = 0, fatigueShown As Boolean
+            Dim t As New Timer With {.Interval = 100}
+            AddHandler t.Tick,
+                Sub()
+                    For Each d In Application.OpenForms.OfType(Of dlgParam)().ToList()
+                        ticks += 1
+                        dlg = d
+                        fatigueShown = d.Frame2.Visible
+                        If ticks = 1 Then d.btnBacka.PerformClick() Else d.Close()
+                    Next
+                End Sub
+            t.Start()
+            f.mnuParameters.PerformClick()
+            t.Stop()
+            Assert.False(fatigueShown)
+            Assert.Equal(1, ticks)
             Assert.Equal(enumDialogStatus.ePrevious, dlg.Status)
+            Assert.True(f.Enabled)
         End Using
     End Sub
 

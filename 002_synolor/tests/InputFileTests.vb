@@ -39,6 +39,8 @@ Public Class InputFileTests
                 .Fatigue.Reduction_bent_stirrups.Value = False
                 .CurrentReinforcment.AsShear.Data.GetValuesFromCsvFile(WriteStirrups(IO.Path.GetDirectoryName(path)))
             End With
+            synolorApp.Construction.SetCommonCalcParameters()
+            Assert.Equal(0.012!, synolorApp.Construction.Stirrup.Diameter)
             synolorApp.Info.Projekt = "Bro över ån"
             ' What Save as does once its dialog has given the name.
             synolorApp.InputParam.SetIndataFileName(path)
@@ -60,6 +62,8 @@ Public Class InputFileTests
                 Assert.True(.CurrentReinforcment.AsShear.Data.GetAsShearTeta(6.0!, Asw, teta))
                 Assert.Equal(0.001005!, Asw, 6)
                 Assert.Equal(40.0!, teta)
+                .SetCommonCalcParameters()
+                Assert.Equal(0.012!, .Stirrup.Diameter)
             End With
             Assert.Equal("Bro över ån", synolorApp.Info.Projekt)
         End Using
