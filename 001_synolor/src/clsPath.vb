@@ -81,14 +81,17 @@ Public Class clsPath
     ''' The section's coordinate along the line, 0 when the section is missing.
     ''' </summary>
     Public Function GetScrd(iLine As Integer, iSection As Integer) As Single
-        Dim v As TvarsnittBufferValue
+        Return Value(iLine, iSection).scrd
+    End Function
+    ''' <summary>
+    ''' A section's buffered values, all zero when it is missing.
+    ''' </summary>
+    Private Function Value(line As Integer, section As Integer) As TvarsnittBufferValue
         Dim key As SectionKey
-        key = Nothing
-        key.Line = iLine
-        key.Section = iSection
-        v = Nothing
-        If Lista.TryGetValue(key, v) Then Return v.scrd
-        Return 0
+        key.Line = line
+        key.Section = section
+        Value = Nothing
+        Lista.TryGetValue(key, Value)
     End Function
 
 

@@ -64,15 +64,4 @@ Partial Public Class clsPath
         scrd = v.scrd
         Support = v.Support
     End Sub
-
-    ''' <summary>
-    ''' A section's buffered values, all zero when it is missing.
-    ''' </summary>
-    Private Function Value(line As Integer, section As Integer) As TvarsnittBufferValue
-        Dim key As SectionKey
-        key.Line = line
-        key.Section = section
-        Value = Nothing
-        Lista.TryGetValue(key, Value)
-    End Function
 End Class
