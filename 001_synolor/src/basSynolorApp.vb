@@ -11,6 +11,7 @@ Public Module basSynolorApp
         Application.EnableVisualStyles()
         Dim frm As New frmMain
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 End Module
