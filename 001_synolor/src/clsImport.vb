@@ -24,11 +24,10 @@ Public Class clsImport
                 ' "C:\p\Bridge_Geometry.csv" gives folder "C:\p" and project "Bridge".
                 If sz.Contains(".") Then
                     Dim path As FileInfo = My.Computer.FileSystem.GetFileInfo(sz)
+                    ' With no "_" in the name, IndexOf gives -1 and Left throws before folder and
+                    ' project change. The catch shows a message.
+                    mProject = Left(path.Name, path.Name.IndexOf("_"))
                     mFilePath = path.DirectoryName
-                    mProject = path.Name
-                    ' With no "_" in the name, IndexOf gives -1 and Left throws. The catch shows a
-                    ' message after mFilePath has already changed.
-                    mProject = Left(mProject, mProject.IndexOf("_"))
                 Else
                     mFilePath = sz
                     ' A folder alone keeps the current project and uses "Template" only when none

@@ -90,7 +90,7 @@ Public Class clsSectionForce
         myFile.ReadFile()
         myFile.Reset()
 
-        Dim ifirstrow As Short = -1
+        Dim ifirstrow As Integer = -1
 
         Clear()
         While myFile.GetRow(TmpRad)

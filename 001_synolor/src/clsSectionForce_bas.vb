@@ -200,6 +200,7 @@ Public Class clsSectionForce_bas
         CountList.Clear()
 
         For iSection As Integer = 0 To NoOfSections - 1
+            SectionForce = Nothing
             SectionForce.MEdmax = 0.1
             keySectionForce.Line = 0
             keySectionForce.Section = iSection
@@ -211,6 +212,7 @@ Public Class clsSectionForce_bas
     Sub Add(NoOfSections As Integer)
         Dim cnt As Integer = Count(0)
         For iSection As Integer = cnt To NoOfSections - 1
+            SectionForce = Nothing
             SectionForce.MEdmax = 0.1
             keySectionForce.Line = 0
             keySectionForce.Section = iSection
@@ -712,7 +714,7 @@ Public Class clsSectionForce_bas
 
         If szRub <> Nothing Then
             synolorApp.Doc.AddRows(2)
-            synolorApp.Doc.AddText(RubReport)
+            synolorApp.Doc.AddText(szRub)
         End If
 
         synolorApp.Doc.BeginTable(0)

@@ -27,6 +27,11 @@ Public Class frmMain
         Me.Hide()
     End Sub
 
+    Private Sub edtProjekt_TextChanged(sender As Object, e As EventArgs) Handles edtProjekt.TextChanged
+        ' A typed project name is kept, so Skriv shows it back after the path changes.
+        synolorApp.Construction.Project = edtProjekt.Text
+    End Sub
+
     Private Sub edtFilePath_TextChanged(sender As Object, e As EventArgs) Handles edtFilePath.TextChanged
         synolorApp.Construction.SetFilePath(edtFilePath.Text)
         Update_ListFiles()

@@ -69,6 +69,11 @@ Public Class CdbImportTests
             Dim caption = MessageCaption(Sub() f.edtFilePath.Text = dir & "_missing")
             Assert.Equal("cdbImport : Read", caption)
             Assert.Equal(5, f.lblFileList.Items.Count)
+
+            ' A project name typed before the path is edited stays.
+            f.edtProjekt.Text = "Typed"
+            f.edtFilePath.Text = dir
+            Assert.Equal("Typed", f.edtProjekt.Text)
         End Using
     End Sub
 
@@ -121,6 +126,7 @@ Public Class CdbImportTests
             Assert.Equal(-14.5, .Ultimate(0).Mmin.N, 3)
             Assert.Equal(-304.0, .Ultimate(0).Vmax.V, 3)
             Assert.Equal(-4.0, .Ultimate(0).Vmax.Vp, 3)
+            Assert.Equal(-1.0, .Ultimate(0).Vmax.N, 3)
             Assert.Equal(64.0, .ServiceCrackWidth(0).Mmax.V, 3)
             Assert.Equal(-240.0, .ServiceCrackControl(0).Mmin.M, 3)
             Assert.Null(.FatiguePermanent)

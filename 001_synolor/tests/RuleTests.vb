@@ -26,6 +26,21 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Sub New_sections_get_placeholders_whatever_was_loaded_before()
+        Dim store As New clsSectionForce_bas(clsSectionForce_bas.enumType.ULSBending)
+        store.AddMax(0, 0, New List(Of clsSectionForce_bas.structSectionForce_NMV) From {
+            New clsSectionForce_bas.structSectionForce_NMV With {.NEdmin = -5, .MEdmin = -20, .VEdmin = -3, .NEdmax = 5, .MEdmax = 30, .VEdmax = 7}})
+        Dim placeholder As New clsSectionForce_bas.structSectionForce_NMV With {.MEdmax = 0.1}
+        Dim n1, m1, v1, n2, m2, v2 As Single
+        store.Load(0, 0, n1, m1, v1, n2, m2, v2, "kN")
+        store.Add(2)
+        Assert.Equal(placeholder, store.GetRow(New clsSectionForce_bas.structkeySectionForce With {.Section = 1}))
+        store.Load(0, 0, n1, m1, v1, n2, m2, v2, "kN")
+        store.initialize(2)
+        Assert.Equal(placeholder, store.GetRow(New clsSectionForce_bas.structkeySectionForce With {.Section = 0}))
+    End Sub
+
+    <Fact>
     Sub Shear_keeps_the_side_with_the_largest_absolute_shear_in_MN()
         Dim store As New clsSectionShearForce_bas(clsSectionShearForce_bas.enumType.ULSShear)
         Dim row As clsSectionShearForce_bas.structSectionForce_NMVV

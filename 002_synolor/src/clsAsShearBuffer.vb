@@ -202,13 +202,14 @@ Public Class clsAsShearBuffer
 	End Sub
 	''' <summary>
 	''' The arguments are ByRef. After SAVE, the caller's fxbeg and fxend hold the positions
-	''' relative to xRef. LOAD adds xRef back.
+	''' relative to xRef. LOAD adds xRef back; an id not in the buffer leaves them as they are and
+	''' gives False.
 	''' </summary>
 	Public Function DataAccess(ByRef Id As Integer, ByRef eRef As Integer, ByRef xRef As Single, ByRef fxbeg As Single, ByRef fxend As Single, ByRef farea As Single, ByRef fdiam As Single, ByRef falpha As Single, ByRef fteta As Single, ByRef fAntalSkar As Single, ByRef szLittra As String, ByRef szComnd As String)
 		Dim key As New AsShearKey
 		key.Id = Id
 		If szComnd = "LOAD" Then
-			Load(key, eRef, xRef, fxbeg, fxend, farea, fdiam, falpha, fteta, fAntalSkar, szLittra)
+			If Not Load(key, eRef, xRef, fxbeg, fxend, farea, fdiam, falpha, fteta, fAntalSkar, szLittra) Then Return False
 			fxbeg += xRef
 			fxend += xRef
 			Return True
@@ -357,7 +358,7 @@ Public Class clsAsShearBuffer
 		Dim cReadValue As New clsReadCsvValues
 		Dim r As Integer
 		Dim szRad As String = ""
-		cReadValue.Cols = 6
+		cReadValue.Cols = 8
 		cReadValue.Col = enumAsSkjuvningReadCsv.exBeg : cReadValue.ColName = "xStart"
 		cReadValue.Col = enumAsSkjuvningReadCsv.exend : cReadValue.ColName = "xSlut"
 		cReadValue.Col = enumAsSkjuvningReadCsv.eArea : cReadValue.ColName = "Area"

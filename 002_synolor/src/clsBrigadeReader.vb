@@ -19,7 +19,8 @@ Public Class clsBrigadeReader
     Public Property NoOfLines As Integer
     Public Property NoOfSections As Integer
     ''' <summary>
-    ''' Cleared after the first node sets the section data, so that data comes from one node only.
+    ''' Cleared after the first node of a read sets the section data, so that data comes from one
+    ''' node only.
     ''' </summary>
     Dim bSetTvarsnitt As Boolean = True
 
@@ -43,6 +44,8 @@ Public Class clsBrigadeReader
         ' desc must start empty so that its entries line up with the line indexes counted from 0
         ' below. Write looks up Ids by that index.
         clsLines.desc.Clear()
+        bSetTvarsnitt = True
+        NoOfLines = 0
         ' Every item is offered to all four extractors, and each one returns at once for items of
         ' other types. LineDirectionTrans is set when the InputInfo item is reached, so node lines
         ' before it in the file use the value left from earlier.
@@ -65,8 +68,6 @@ Public Class clsBrigadeReader
         timer.Start()
         timer.Stop()
         debugInfo.AppendFormat("Time to save file: {0}{1}", timer.ElapsedMilliseconds, Environment.NewLine)
-        ' NoOfLines is only assigned when a node line is read. With no node lines in the file, it
-        ' keeps its previous value.
         Return NoOfLines
 
     End Function
@@ -510,9 +511,7 @@ Public Class clsBrigadeReader
                     ' only when it is missing. Example: an h of 0.1 in the file is read as 1.
                     If .hSpecified And .h > 0.15 Then h = CSng(.h)
                     If .bwSpecified Then bw = CSng(.bw)
-                    ' Only the first node this instance ever reads sets the section type, h and
-                    ' bw. The flag is never set back to True, so a second Read on the same object
-                    ' leaves them unchanged.
+                    ' Only the first node of each Read sets the section type, h and bw.
                     If bSetTvarsnitt Then
                         If .typeSpecified Then
                             SetTvarsnittTyp(CInt(.type))

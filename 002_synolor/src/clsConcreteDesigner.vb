@@ -33,6 +33,7 @@ Public Class clsConcreteDesigner
 				SLSCrackWidth.SetIndataParam()
 				SLSCrackControl.SetIndataParam()
 				Fatigue.SetIndataParam()
+				Classification.SetIndataParam()
 				bReCalcDimConcreteFatigue = True
 			Else
 				' Or, not OrElse, so every Modifierad_SetIndataParam runs and writes its
@@ -174,7 +175,7 @@ Public Class clsConcreteDesigner
 					ULSBending.Calc()
 
 					ShearBuffer_Ref.bShearResultant = False
-					ULSShear_Ref.Calc(Alllines, ULSBending, ShearBuffer_Ref)
+					ULSShear_Ref.Calc(Alllines, ULSBending_Ref, ShearBuffer_Ref)
 
 					ShearBuffer.bShearResultant = False
 					ULSShear.Calc(Alllines, ULSBending, ShearBuffer)

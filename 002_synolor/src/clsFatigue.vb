@@ -649,7 +649,12 @@ Public Class clsFatigue
             ' Cyclic bend prints the cyclic forces alone, with no permanent or variable part.
             CyclicBending.Load(lLinje, lNr, fNEdmin, fMEdmin, fVEdmin, fNEdmax, fMEdmax, fVEdmax, Nothing)
         ElseIf eFatTyp = enumFatigueForces.eShear Then
-            GetFatShearConc(lLinje, lNr, fNEdmin, fMEdmin, fVEdmin, fNEdmax, fMEdmax, fVEdmax)
+            ' A road bridge prints the factor column beside forces that carry it.
+            If RoadBridge Then
+                GetFatShearReinf(lLinje, lNr, fNEdmin, fMEdmin, fVEdmin, fNEdmax, fMEdmax, fVEdmax)
+            Else
+                GetFatShearConc(lLinje, lNr, fNEdmin, fMEdmin, fVEdmin, fNEdmax, fMEdmax, fVEdmax)
+            End If
         End If
     End Sub
     Public Sub FatBendGrafSst(ByVal Line As Integer, ByRef iSnitt As Integer, _

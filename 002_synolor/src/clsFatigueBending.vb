@@ -127,6 +127,7 @@ Public Class clsFatigueBending
                   spansûÎkningsfaktor = 0
 
                   With DimConcreteFatigue
+                     synolorApp.Construction.Geometry.path.GetMatt(iline, lAntSn, eEnvelope, geom)
                      eSectTens = .TensionSide(MxDFstOk, MxDFstUk, geom.h, geom.en)
                      ' Top tension takes the min-envelope geometry and bottom tension the
                      ' max-envelope geometry.
@@ -515,6 +516,7 @@ Public Class clsFatigueBending
          Next
 
       Next
+      synolorApp.Doc.EndTable()
 
    End Sub
    '******************************************************************************

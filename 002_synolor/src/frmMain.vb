@@ -75,9 +75,11 @@ Public Class frmMain
     End Sub
     ''' <summary>
     ''' Writes the parts chosen in Print selection for the current reinforcement's lines and shows
-    ''' them; without a reinforcement there is nothing to report.
+    ''' them, after calculating what changed since the last calculation (the road-bridge factors of
+    ''' the fatigue tables come from it); without a reinforcement there is nothing to report.
     ''' </summary>
     Private Sub mnuReport_Click(sender As Object, e As EventArgs) Handles mnuReport.Click
+        synolorApp.Construction.CheckModifierad()
         synolorApp.Doc.Clear()
         With synolorApp.Construction
             If .CurrentReinforcment IsNot Nothing Then
@@ -97,8 +99,7 @@ Public Class frmMain
     ''' A section-force table headed by the force's own description.
     ''' </summary>
     Private Shared Sub Report(force As clsSectionForce_bas, lines As List(Of Integer))
-        force.RubReport = force.Desc()
-        force.Report(lines)
+        force.Report(lines, force.Desc())
     End Sub
 
     Private Sub mnuAbout_Click(sender As Object, e As EventArgs) Handles mnuAbout.Click

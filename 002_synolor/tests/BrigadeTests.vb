@@ -141,6 +141,13 @@ Public Class BrigadeTests
                 Assert.Single(.ListOfReinforcement)
                 Assert.Equal((0, 3), (.CurrentReinforcmentid, .CurrentReinforcment.NoOfSections))
                 Assert.Equal({0, 1}, .CurrentReinforcment.Lines.All)
+
+                ' The same reader reading another file takes the section from that file.
+                Dim hand As String = IO.Path.Combine(NewFolder(), "hand.xml")
+                IO.File.WriteAllText(hand, String.Format(HandFile, String.Format(HandNode, 2, 0.5), ""))
+                .ReadBrigadeFile.FileName = hand
+                .ReadBrigadeFile.Read(.Geometry)
+                Assert.Equal((0.8F, 1.0F), (.Tvarsnitt.h.num, .Tvarsnitt.bw.num))
             End With
             Assert.Equal(path & " : 2 lines", frm.lblStatus.Text)
         End Using

@@ -80,7 +80,7 @@ Public Class CalcTests
             For s As Integer = 0 To 2
                 .ClassA_Bending.AddMax(0, s, M(-50, 100))
                 .ClassB_Bending.AddMax(0, s, M(-30, 80))
-                .ClassA_Shear.AddMax(0, s, V(60))
+                .ClassA_Shear.AddMax(0, s, V(If(s = 1, 178, 60)))
                 .ClassB_Shear.AddMax(0, s, V(40))
             Next
             .Calc.Value = True
@@ -94,11 +94,33 @@ Public Class CalcTests
                            Return As2
                        End Function
         Dim AsRef As Single = AsBottom()
+        Dim mid As New clsSectionForce_bas.structkeySectionForce With {.Line = 0, .Section = 1}
+        Dim AswRef As Single = c.ShearBuffer_Ref.Asw(mid)
         c.Classification.ANew_bending.num = 900
         c.Classification.BNew_bending.num = 600
         Assert.True(AsBottom() > AsRef)
+        ' The reference shear, 268 kN at mid-span just above VRd,c, rests on the reference bending.
+        Assert.True(AswRef > 0)
+        Assert.Equal(AswRef, c.ShearBuffer_Ref.Asw(mid))
+        Assert.Equal(900.0!, synolorApp.InputParam.GetIndataParamSingle(enumInPar.eParam_Classification_ANew_bending))
         ' The reference list keeps the forces without traffic plus the unscaled class forces.
         Assert.Equal(0.58!, c.ULSBending_Ref.Force.GetRow(New clsSectionForce_bas.structkeySectionForce With {.Line = 0, .Section = 1}).MEdmax, 3)
+    End Sub
+
+    <Fact>
+    Sub S5_Fatigue_tension_side_is_found_on_the_sections_own_geometry()
+        Dim c As clsConcreteDesigner = Model()
+        ' Section 0, the first calculated: 400 kN compression at the top face (Nexc 0) and -20 kNm,
+        ' constant, so the bottom is in tension and no stress range arises.
+        c.Geometry.path.DataAccess(0, 0, "00", 0.0!, 0.5!, 0.5!, 1.0!, 0.0!, True, "SAVE")
+        Dim key As New clsSectionForce_bas.structkeySectionForce With {.Line = 0, .Section = 0}
+        c.Fatigue.PermBending.m_SectionForceList(key) = New clsSectionForce_bas.structSectionForce_NMV With {.NEdmin = -0.4, .MEdmin = -0.02, .NEdmax = -0.4, .MEdmax = -0.02}
+        c.Fatigue.VarBending.m_SectionForceList(key) = Nothing
+        c.Fatigue.CyclicBending.m_SectionForceList(key) = Nothing
+        c.CheckModifierad(True)
+        Dim v(5) As Single
+        Assert.True(c.Fatigue.Bending.FatBendFile.DataAccess(0, 0, enumFatBendBuffer.eFatNN106, v(0), v(1), v(2), v(3), v(4), v(5), "LOAD"))
+        Assert.Equal({0.0!, 0.0!}, {v(2), v(5)})
     End Sub
 
     <Fact>

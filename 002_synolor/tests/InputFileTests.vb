@@ -84,6 +84,10 @@ Public Class InputFileTests
             Assert.True(data.GetAsShearDiamBeta(6.0!, diam, beta, teta, skar))
             Assert.Equal(0.012!, diam)
             Assert.False(data.GetAsShearTeta(9.0!, Asw, teta))
+            ' An id not in the buffer leaves the current range where it is.
+            data.Ref.xRef = 1
+            data.Load(7)
+            Assert.Equal((4.0!, 8.0!), (data.xBeg.num, data.xEnd.num))
         End Using
     End Sub
 

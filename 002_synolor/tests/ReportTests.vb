@@ -3,8 +3,7 @@ Public Class ReportTests
 
     ''' <summary>
     ''' Started as the program starts, with one line of 11 sections (supports at sections 1, 6 and
-    ''' 11), ULS and the six fatigue forces in kN, and one reinforcement. Palmgren-Miner, because the
-    ''' road-bridge factors come from the calculation.
+    ''' 11), ULS and the six fatigue forces in kN, and one reinforcement; Palmgren-Miner.
     ''' </summary>
     Private Shared Function Model() As frmMain
         Dim f As frmMain = StartTests.Start()
@@ -18,6 +17,7 @@ Public Class ReportTests
                     force.AddMax(0, s, rows)
                 Next
             Next
+            clsLines.desc.Add("000")
             .AddReinforcment()
             .Fatigue.Metod = enumMethod.eMethod_Palmgren_Miner_rule
         End With
@@ -54,6 +54,16 @@ Public Class ReportTests
                 f.mnuReport.PerformClick()
                 Assert.Equal(5, Rows(f.txtReport.Text, "ULS Bending"))
             End With
+        End Using
+    End Sub
+
+    <Fact>
+    Sub S6_Report_on_a_road_bridge_first_calculates_the_factors_it_prints()
+        Using f = Model()
+            synolorApp.Construction.Fatigue.Metod = enumMethod.eMethod_NN2Road_bridge
+            f.mnuReport.PerformClick()
+            Assert.Contains("Fatigue Road bridge NN2", f.txtReport.Text)
+            Assert.Contains("VEd    Fakt", f.txtReport.Text)
         End Using
     End Sub
 
