@@ -229,28 +229,27 @@ Public Class clsBrigadeReader
     ''' the intended value before Write builds the nodes.
     ''' </summary>
     Private Sub SetLineDirectionTrans(info As InputInfo)
-        Dim tmpInputInfo = info
-        With tmpInputInfo.ResultData
-            LineDirectionTrans = If(.LineDirection = "T", True, False)
+        With info.ResultData
+            LineDirectionTrans = (.LineDirection = "T")
         End With
     End Sub
     Private Sub SetGeometry(ByRef nodeGeometry As NodeGeometry, lineNo As Integer, sectionNo As Integer)
         Dim node_ As String = Nothing
         Dim coord1 As Single
         Const coord2 As Single = 0.0
-        Dim value1 As Single
+        Dim hok As Single
         Dim height As Single
         Dim webWidth As Single
-        Dim value4 As Single
+        Dim Nexc As Single
         Dim isSupport As Boolean
 
         synolorApp.Construction.Geometry.path.DataAccess(lineNo, sectionNo,
             node_,
             coord1,
-            value1,
+            hok,
             height,
             webWidth,
-            value4,
+            Nexc,
             isSupport,
             "LOAD")
 

@@ -1,6 +1,4 @@
-Imports System.Drawing.Text
 Imports System.IO
-Imports System.Windows.Forms
 
 Public Class clsImport
     ''' <summary>

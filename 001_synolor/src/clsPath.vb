@@ -1,5 +1,4 @@
 Option Explicit On
-Imports System.Windows.Forms
 
 ''' <summary>
 ''' Buffer of beam geometry per line and section. It is filled from a semicolon-separated file whose

@@ -29,13 +29,13 @@ Partial Class frmMain
         Me.edtProjekt = New System.Windows.Forms.TextBox()
         Me.edtFilePath = New System.Windows.Forms.TextBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.lblFileList = New System.Windows.Forms.ListBox()
+        Me.lstFileList = New System.Windows.Forms.ListBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.lblToFile = New System.Windows.Forms.Label()
-        Me.butttonBrowseSectionFile = New System.Windows.Forms.Button()
+        Me.buttonBrowseSectionFile = New System.Windows.Forms.Button()
         Me.lblFiles2Merge = New System.Windows.Forms.Label()
         Me.btnTemplate = New System.Windows.Forms.Button()
-        Me.butttonBrowsePath = New System.Windows.Forms.Button()
+        Me.buttonBrowsePath = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'OKButton
@@ -88,13 +88,13 @@ Partial Class frmMain
         Me.Label2.TabIndex = 4
         Me.Label2.Text = "FilePath"
         '
-        'lblFileList
+        'lstFileList
         '
-        Me.lblFileList.FormattingEnabled = True
-        Me.lblFileList.Location = New System.Drawing.Point(67, 96)
-        Me.lblFileList.Name = "lblFileList"
-        Me.lblFileList.Size = New System.Drawing.Size(178, 173)
-        Me.lblFileList.TabIndex = 6
+        Me.lstFileList.FormattingEnabled = True
+        Me.lstFileList.Location = New System.Drawing.Point(67, 96)
+        Me.lstFileList.Name = "lstFileList"
+        Me.lstFileList.Size = New System.Drawing.Size(178, 173)
+        Me.lstFileList.TabIndex = 6
         '
         'Label3
         '
@@ -113,14 +113,14 @@ Partial Class frmMain
         Me.lblToFile.TabIndex = 8
         Me.lblToFile.Text = "FilePath"
         '
-        'butttonBrowseSectionFile
+        'buttonBrowseSectionFile
         '
-        Me.butttonBrowseSectionFile.Location = New System.Drawing.Point(251, 44)
-        Me.butttonBrowseSectionFile.Name = "butttonBrowseSectionFile"
-        Me.butttonBrowseSectionFile.Size = New System.Drawing.Size(29, 23)
-        Me.butttonBrowseSectionFile.TabIndex = 9
-        Me.butttonBrowseSectionFile.Text = ">>"
-        Me.butttonBrowseSectionFile.UseVisualStyleBackColor = True
+        Me.buttonBrowseSectionFile.Location = New System.Drawing.Point(251, 44)
+        Me.buttonBrowseSectionFile.Name = "buttonBrowseSectionFile"
+        Me.buttonBrowseSectionFile.Size = New System.Drawing.Size(29, 23)
+        Me.buttonBrowseSectionFile.TabIndex = 9
+        Me.buttonBrowseSectionFile.Text = ">>"
+        Me.buttonBrowseSectionFile.UseVisualStyleBackColor = True
         '
         'lblFiles2Merge
         '
@@ -140,27 +140,27 @@ Partial Class frmMain
         Me.btnTemplate.Text = "Template"
         Me.btnTemplate.UseVisualStyleBackColor = True
         '
-        'butttonBrowsePath
+        'buttonBrowsePath
         '
-        Me.butttonBrowsePath.Location = New System.Drawing.Point(251, 18)
-        Me.butttonBrowsePath.Name = "butttonBrowsePath"
-        Me.butttonBrowsePath.Size = New System.Drawing.Size(29, 23)
-        Me.butttonBrowsePath.TabIndex = 12
-        Me.butttonBrowsePath.Text = ">>"
-        Me.butttonBrowsePath.UseVisualStyleBackColor = True
+        Me.buttonBrowsePath.Location = New System.Drawing.Point(251, 18)
+        Me.buttonBrowsePath.Name = "buttonBrowsePath"
+        Me.buttonBrowsePath.Size = New System.Drawing.Size(29, 23)
+        Me.buttonBrowsePath.TabIndex = 12
+        Me.buttonBrowsePath.Text = ">>"
+        Me.buttonBrowsePath.UseVisualStyleBackColor = True
         '
         'frmMain
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(444, 321)
-        Me.Controls.Add(Me.butttonBrowsePath)
+        Me.Controls.Add(Me.buttonBrowsePath)
         Me.Controls.Add(Me.btnTemplate)
         Me.Controls.Add(Me.lblFiles2Merge)
-        Me.Controls.Add(Me.butttonBrowseSectionFile)
+        Me.Controls.Add(Me.buttonBrowseSectionFile)
         Me.Controls.Add(Me.lblToFile)
         Me.Controls.Add(Me.Label3)
-        Me.Controls.Add(Me.lblFileList)
+        Me.Controls.Add(Me.lstFileList)
         Me.Controls.Add(Me.edtFilePath)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.edtProjekt)
@@ -181,11 +181,11 @@ Partial Class frmMain
     Friend WithEvents edtProjekt As TextBox
     Friend WithEvents edtFilePath As TextBox
     Friend WithEvents Label2 As Label
-    Friend WithEvents lblFileList As ListBox
+    Friend WithEvents lstFileList As ListBox
     Friend WithEvents Label3 As Label
     Friend WithEvents lblToFile As Label
-    Friend WithEvents butttonBrowseSectionFile As Button
+    Friend WithEvents buttonBrowseSectionFile As Button
     Friend WithEvents lblFiles2Merge As Label
     Friend WithEvents btnTemplate As Button
-    Friend WithEvents butttonBrowsePath As Button
+    Friend WithEvents buttonBrowsePath As Button
 End Class

@@ -1,15 +1,15 @@
 Public Class frmMain
     Private ToolTipText As ToolTip = New ToolTip()
 
-    Private Sub form1_load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.Text = Application.ProductName
         Me.MaximizeBox = False
         edtProjekt.Text = synolorApp.Construction.Project
         ' Setting this raises TextChanged, so SetFilePath and the file listing run before Skriv
         ' below.
         edtFilePath.Text = synolorApp.Construction.FilePath
-        ToolTipText.SetToolTip(butttonBrowsePath, "Browse folderpath, find csv files path")
-        ToolTipText.SetToolTip(butttonBrowseSectionFile, "Browse filepath, find csv files")
+        ToolTipText.SetToolTip(buttonBrowsePath, "Browse folderpath, find csv files path")
+        ToolTipText.SetToolTip(buttonBrowseSectionFile, "Browse filepath, find csv files")
         Skriv()
     End Sub
     Private Sub OKButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OKButton.Click
@@ -37,7 +37,7 @@ Public Class frmMain
         Update_ListFiles()
     End Sub
 
-    Private Sub butttonBrowsePath_Click(sender As Object, e As EventArgs) Handles butttonBrowsePath.Click
+    Private Sub buttonBrowsePath_Click(sender As Object, e As EventArgs) Handles buttonBrowsePath.Click
         Dim fd As FolderBrowserDialog = New FolderBrowserDialog
         With fd
             .SelectedPath = clsImport.GetFilePath
@@ -48,7 +48,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub butttonBrowseSectionFile_Click(sender As Object, e As EventArgs) Handles butttonBrowseSectionFile.Click
+    Private Sub buttonBrowseSectionFile_Click(sender As Object, e As EventArgs) Handles buttonBrowseSectionFile.Click
         Dim ofd As OpenFileDialog = New OpenFileDialog
         With ofd
             .Filter = "Alla filer (*.csv)|*.csv"
@@ -81,9 +81,9 @@ Public Class frmMain
             Dim myFiles As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(path, FileIO.SearchOption.SearchTopLevelOnly, searchstring)
             ' Cleared only after GetFiles succeeds, so a bad path keeps the old list and shows a
             ' message instead.
-            lblFileList.Items.Clear()
+            lstFileList.Items.Clear()
             For Each Item As String In myFiles
-                lblFileList.Items.Add(clsImport.GetFileName(Item))
+                lstFileList.Items.Add(clsImport.GetFileName(Item))
             Next Item
         Catch ex As Exception
             Dim s As String = ex.Source & vbNewLine + ex.Message

@@ -38,8 +38,8 @@ Public Class CdbImportTests
             app.Construction.SetFilePath(dir)
             f.Update_ListFiles()
             Assert.Equal(dir, f.edtFilePath.Text)
-            Assert.Equal(5, f.lblFileList.Items.Count)
-            Assert.All(f.lblFileList.Items.Cast(Of String), Sub(s) Assert.Contains("Bridge_", s))
+            Assert.Equal(5, f.lstFileList.Items.Count)
+            Assert.All(f.lstFileList.Items.Cast(Of String), Sub(s) Assert.Contains("Bridge_", s))
         End Using
     End Sub
 
@@ -64,11 +64,11 @@ Public Class CdbImportTests
         Using f As New frmMain
             f.Show()
             f.edtFilePath.Text = dir
-            Assert.Equal(5, f.lblFileList.Items.Count)
+            Assert.Equal(5, f.lstFileList.Items.Count)
 
             Dim caption = MessageCaption(Sub() f.edtFilePath.Text = dir & "_missing")
             Assert.Equal("cdbImport : Read", caption)
-            Assert.Equal(5, f.lblFileList.Items.Count)
+            Assert.Equal(5, f.lstFileList.Items.Count)
 
             ' A project name typed before the path is edited stays.
             f.edtProjekt.Text = "Typed"
