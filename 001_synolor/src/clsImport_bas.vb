@@ -302,7 +302,7 @@ Public Class clscaeDocument
     ''' <summary>
     ''' True when the open table's column headings are due: at its first row and after a new page.
     ''' </summary>
-    Function PrintHeading() As Object
+    Function PrintHeading() As Boolean
         PrintHeading = m_bHeading
         m_bHeading = False
     End Function

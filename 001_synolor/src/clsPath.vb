@@ -258,7 +258,7 @@ Public Class clsPath
                 myRowValues.Init(TmpRad)
                 ifirstrow = 0
             Else
-                myRowValues.ValuesFormCsvString(TmpRad)
+                myRowValues.ValuesFromCsvString(TmpRad)
                 iLine = myRowValues.GetColValue(enumGeometri.line) - 1
                 iSection = myRowValues.GetColValue(enumGeometri.section) - 1
                 Scrd = myRowValues.GetColValue(enumGeometri.xcoord)

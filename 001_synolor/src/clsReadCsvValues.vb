@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Reads the values of one ';'-separated row by column name. Col and ColName name the wanted
-''' columns, Init finds them in the header row, ValuesFormCsvString splits a data row and
+''' columns, Init finds them in the header row, ValuesFromCsvString splits a data row and
 ''' GetColValue gives the text of a wanted column.
 ''' </summary>
 Public Class clsReadCsvValues
@@ -31,7 +31,7 @@ Public Class clsReadCsvValues
         Next
     End Sub
 
-    Public Sub ValuesFormCsvString(ByVal row As String)
+    Public Sub ValuesFromCsvString(ByVal row As String)
         m_Values = row.Split(";"c)
     End Sub
 

@@ -102,7 +102,7 @@ Public Class clsSectionForce
                 ' The list is reused, so it is emptied each row and AddMax receives only this
                 ' row's values.
                 sectionValues.Clear()
-                myRowValues.ValuesFormCsvString(TmpRad)
+                myRowValues.ValuesFromCsvString(TmpRad)
                 iLine = myRowValues.GetColValue(enumSectionfore.line) - 1
                 iSection = myRowValues.GetColValue(enumSectionfore.section) - 1
                 myStucturedSectionForce.NEdmin = myRowValues.GetColValue(enumSectionfore.NEd_min)

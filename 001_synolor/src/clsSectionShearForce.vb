@@ -116,7 +116,7 @@ Public Class clsSectionShearForce
             Else
                 ' Emptied each row, so AddMax receives a single entry for this line and section.
                 sectionValues.Clear()
-                myRowValues.ValuesFormCsvString(TmpRad)
+                myRowValues.ValuesFromCsvString(TmpRad)
                 iLine = myRowValues.GetColValue(enumSectionforeShear.line) - 1
                 iSection = myRowValues.GetColValue(enumSectionforeShear.section) - 1
                 myStucturedSectionForce.NEdmin = myRowValues.GetColValue(enumSectionforeShear.NEd_min)

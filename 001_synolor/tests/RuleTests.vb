@@ -12,7 +12,7 @@ Public Class RuleTests
         values.Col = 1
         values.ColName = "b"
         values.Init("b;x;a;")
-        values.ValuesFormCsvString("1200,5;7;2.25;")
+        values.ValuesFromCsvString("1200,5;7;2.25;")
         Dim culture = Thread.CurrentThread.CurrentCulture
         Try
             For Each name As String In {"en-US", "sv-SE"}

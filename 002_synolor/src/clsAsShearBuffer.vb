@@ -381,7 +381,7 @@ Public Class clsAsShearBuffer
 				cReadValue.Init(szRad)
 				r = 0
 			Else
-				cReadValue.ValuesFormCsvString(szRad)
+				cReadValue.ValuesFromCsvString(szRad)
 				xBeg.txt = cReadValue.GetColValue(enumAsSkjuvningReadCsv.exBeg)
 				xEnd.txt = cReadValue.GetColValue(enumAsSkjuvningReadCsv.exend)
 				Area.txtbase = cReadValue.GetColValue(enumAsSkjuvningReadCsv.eArea)

@@ -6,7 +6,7 @@ Partial Public Class clscaeDocument
     ''' The same as PrintHeading(); n, the rows about to be written, does not change it.
     ''' </summary>
     Function PrintHeading(n As Integer) As Boolean
-        Return CBool(PrintHeading())
+        Return PrintHeading()
     End Function
     ''' <summary>
     ''' A new page shows as an empty row in the text; the open table's column headings are due
