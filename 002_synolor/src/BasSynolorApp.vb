@@ -10,12 +10,12 @@ Public Module basSynolorApp
     ''' this gives -999999; placed above max_kraft it would give 0.
     ''' </summary>
     Public min_kraft As Single = -max_kraft
-    Public MaxAntalSnitt As Integer = 500
+    Public MaxAntalSnitt As Integer = MXSNIT
     ''' <summary>
     ''' 500 * 1.5 gives 750.
     ''' </summary>
     Public MaxAntalAsSnitt As Integer = CInt(MaxAntalSnitt * 1.5)
-    Public MaxAntalLinjer As Integer = 50
+    Public MaxAntalLinjer As Integer = MXLinjer
     Public bOptionLinjer As Boolean = True
     Public bOptionKlassning As Boolean = False
 

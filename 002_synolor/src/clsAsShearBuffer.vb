@@ -166,7 +166,7 @@ Public Class clsAsShearBuffer
 			' Text is a prefix character, the diameter in mm, the number of legs, "s", and the
 			' spacing. For example, "16 2s200" follows the prefix. Legs are shown with one decimal
 			' only when not whole.
-			Dim text = CChar(Convert.ToChar(934)) + (Diameter.num * 1000).ToString("0")
+			Dim text = Convert.ToChar(934) + (Diameter.num * 1000).ToString("0")
 			If AntalSkar.num = System.Math.Round(AntalSkar.num, 0) Then
 				text = text & " " & AntalSkar.num.ToString("0") & "s" + Delning.ToString("0")
 			Else

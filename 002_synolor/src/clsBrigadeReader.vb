@@ -59,8 +59,8 @@ Public Class clsBrigadeReader
             ' within the line.
             ExtractResultNodeLineData(InputElement, i, Ilast)
             debugInfo.AppendFormat("Elapsed time ExtractResultNodeLineData:{0}{1}", timer.ElapsedMilliseconds, Environment.NewLine)
-            ExtraxtElementData(InputElement, Geometry)
-            debugInfo.AppendFormat("Elapsed time ExtraxtElementData:{0}{1}", timer.ElapsedMilliseconds, Environment.NewLine)
+            ExtractElementData(InputElement, Geometry)
+            debugInfo.AppendFormat("Elapsed time ExtractElementData:{0}{1}", timer.ElapsedMilliseconds, Environment.NewLine)
         Next
         timer.Stop()
         debugInfo.AppendFormat("Elapsed time total:{0}{1}", timer.ElapsedMilliseconds, Environment.NewLine)
@@ -217,15 +217,15 @@ Public Class clsBrigadeReader
 
     Private Sub SetGeometry(ByRef nodeGeometry As NodeGeometry, lineNo As Integer, sectionNo As Integer)
         Dim UID As String = ""
-        Dim a As Single
-        Dim B As Single
-        Dim c As Single
+        Dim scrd As Single
+        Dim scrd2 As Single
+        Dim hok As Single
         Dim h As Single
         Dim bw As Single
-        Dim t As Single
+        Dim Nexc As Single
         Dim Support As Boolean
         synolorApp.Construction.Geometry.path.DataAccess(lineNo, sectionNo,
-                                                        UID, a, B, c, h, bw, t, Support, "LOAD")
+                                                        UID, scrd, scrd2, hok, h, bw, Nexc, Support, "LOAD")
         ' Each value is paired with its Specified flag. On reading, hSpecified, bwSpecified and
         ' typeSpecified decide whether h, bw and type are used at all.
         With nodeGeometry
@@ -239,10 +239,10 @@ Public Class clsBrigadeReader
             .type = 7
             .typeSpecified = True
             'Not used. For backward compatibility only.
-            .Tcoord = If(LineDirectionTrans, a, B)
+            .Tcoord = If(LineDirectionTrans, scrd, scrd2)
             .TcoordSpecified = True
             'Not used. For backward compatibility only.
-            .Lcoord = If(Not LineDirectionTrans, a, B)
+            .Lcoord = If(Not LineDirectionTrans, scrd, scrd2)
             .LcoordSpecified = True
         End With
 
@@ -463,14 +463,14 @@ Public Class clsBrigadeReader
             With .ResultData
                 ' Only "T" makes this True; any other value makes it False.
                 LineDirectionTrans = (.LineDirection = "T")
-                Dim clsA As Single = CSng(.ClassAValue)
-                Dim clsB As Single = CSng(.ClassBValue)
+                Dim ClassA As Single = CSng(.ClassAValue)
+                Dim ClassB As Single = CSng(.ClassBValue)
                 ' Class values are scaled by 10 and copied to both the reference and the new
                 ' bending classification. Example: a ClassAValue of 2.5 becomes 25.
-                synolorApp.Construction.Classification.ARef.num = CType(clsA * 10, Single)
-                synolorApp.Construction.Classification.BRef.num = CType(clsB * 10, Single)
-                synolorApp.Construction.Classification.ANew_bending.num = CType(clsA * 10, Single)
-                synolorApp.Construction.Classification.BNew_bending.num = CType(clsB * 10, Single)
+                synolorApp.Construction.Classification.ARef.num = ClassA * 10
+                synolorApp.Construction.Classification.BRef.num = ClassB * 10
+                synolorApp.Construction.Classification.ANew_bending.num = ClassA * 10
+                synolorApp.Construction.Classification.BNew_bending.num = ClassB * 10
             End With
         End With
     End Sub
@@ -635,7 +635,7 @@ Public Class clsBrigadeReader
             debugInfo.AppendFormat("Elapsed time after {0} row: {1}{2}", lineNo.ToString, timer.ElapsedMilliseconds.ToString, Environment.NewLine)
         End With
     End Sub
-    Private Sub ExtraxtElementData(element As Object, ByRef Geometry As clsGeometry)
+    Private Sub ExtractElementData(element As Object, ByRef Geometry As clsGeometry)
         If Not element.GetType() Is GetType(InputElements) Then Return
         'Use this if it is inputelements
         Dim elements = DirectCast(element, InputElements).Element

@@ -52,7 +52,6 @@ Public Class clsFatigueBending
 
       Dim lAntSn As Integer
 
-      Dim spansûÎkningsfaktor As Single : spansûÎkningsfaktor = 1
       Dim Lambda_s, MxDFstOk, MxDFstUk As Single
       Dim MxC, MxS, MxD As Single
       Dim VxC, VxS, VxD As Single
@@ -123,8 +122,6 @@ Public Class clsFatigueBending
                      MxDFstOk = VxS
                      MxDFstUk = MxD
                   End If
-
-                  spansûÎkningsfaktor = 0
 
                   With DimConcreteFatigue
                      synolorApp.Construction.Geometry.path.GetMatt(iline, lAntSn, eEnvelope, geom)

@@ -823,17 +823,17 @@ Public Class clsFatRoadFaktor
     End Sub
 
     ''' <summary>
-    ''' The argument is a section index into FaktBuf, converted with CInt.
+    ''' The factor of section lNr.
     ''' </summary>
-    Public Function Faktor(ByVal lNr As Object) As Single
-        Return FaktBuf(CInt(lNr))
+    Public Function Faktor(ByVal lNr As Integer) As Single
+        Return FaktBuf(lNr)
     End Function
 
     ''' <summary>
     ''' True only where Init set 1.75, which is exact in Single. Always false under Palmgren-Miner.
     ''' </summary>
-    Public Function Support(ByVal lNr As Object) As Boolean
-        Return FaktBuf(CInt(lNr)) = 1.75
+    Public Function Support(ByVal lNr As Integer) As Boolean
+        Return FaktBuf(lNr) = 1.75
     End Function
 End Class
 

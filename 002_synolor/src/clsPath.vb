@@ -8,12 +8,11 @@ Partial Public Class clsPath
         DataAccess(line, section, node, coord1, coord2, h, h, bw, -h / 2, Support, "SAVE")
     End Sub
     ''' <summary>
-    ''' "LOAD" and "SAVE" of a section with both plane coordinates: a = scrd, b = the second
-    ''' coordinate, c = top height, h = bottom height, t = NEd eccentricity. LOAD of a missing
-    ''' section and any other command return False and change nothing.
+    ''' "LOAD" and "SAVE" of a section with both plane coordinates, scrd and scrd2. LOAD of a
+    ''' missing section and any other command return False and change nothing.
     ''' </summary>
-    Public Function DataAccess(ByRef Line As Integer, ByRef Section As Integer, ByRef node As String, ByRef a As Single, ByRef b As Single, ByRef c As Single,
-                               ByRef h As Single, ByRef bw As Single, ByRef t As Single, ByRef Support As Boolean, ByRef COMND As String) As Boolean
+    Public Function DataAccess(ByRef Line As Integer, ByRef Section As Integer, ByRef node As String, ByRef scrd As Single, ByRef scrd2 As Single, ByRef hok As Single,
+                               ByRef huk As Single, ByRef bw As Single, ByRef Nexc As Single, ByRef Support As Boolean, ByRef COMND As String) As Boolean
         Dim key As SectionKey
         key.Line = Line
         key.Section = Section
@@ -21,23 +20,23 @@ Partial Public Class clsPath
         If COMND = "LOAD" Then
             If Not Lista.TryGetValue(key, v) Then Return False
             node = v.Node
-            a = v.scrd
-            b = v.scrd2
-            c = v.hok
-            h = v.huk
+            scrd = v.scrd
+            scrd2 = v.scrd2
+            hok = v.hok
+            huk = v.huk
             bw = v.bw
-            t = v.Nexc
+            Nexc = v.Nexc
             Support = v.Support
             Return True
         End If
         If COMND <> "SAVE" Then Return False
         v.Node = node
-        v.scrd = a
-        v.scrd2 = b
-        v.hok = c
-        v.huk = h
+        v.scrd = scrd
+        v.scrd2 = scrd2
+        v.hok = hok
+        v.huk = huk
         v.bw = bw
-        v.Nexc = t
+        v.Nexc = Nexc
         v.Support = Support
         save(key, v)
         Return True

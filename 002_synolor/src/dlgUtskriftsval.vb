@@ -4,7 +4,7 @@ Public Class dlgUtskriftsVal
     ''' value it already holds raises no CheckedChanged, so the handlers alone would not sync the
     ''' child boxes.
     ''' </summary>
-    Private Sub dlgUtskrftsVal_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub dlgUtskriftsVal_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' Start with the bending energy selcetion boxes
         chkULS_IncludeBending.Checked = synolorApp.Construction.Reportstd.IncludeULSBending
         Bending_toggle()
