@@ -9,7 +9,7 @@ Public Class CdbImportTests
     End Function
 
     <Fact>
-    Sub C1_Start_shows_product_name_and_last_project_and_folder()
+    Sub Start_shows_product_name_and_last_project_and_folder()
         Dim dir As String = NewFolder()
         Dim app = Start()
         app.Construction.Project = "Bridge"
@@ -27,7 +27,7 @@ Public Class CdbImportTests
     End Sub
 
     <Fact>
-    Sub C2_Browse_folder_lists_the_project_files()
+    Sub Browse_folder_lists_the_project_files()
         Dim dir As String = NewFolder()
         WriteBridge(dir)
         IO.File.WriteAllText(IO.Path.Combine(dir, "Other_Geometry.csv"), "")
@@ -44,7 +44,7 @@ Public Class CdbImportTests
     End Sub
 
     <Fact>
-    Sub C3_Browse_section_file_takes_folder_and_project_from_the_name()
+    Sub Browse_section_file_takes_folder_and_project_from_the_name()
         Dim dir As String = NewFolder()
         Dim app = Start()
         app.Construction.SetFilePath(IO.Path.Combine(dir, "Bridge_Geometry.csv"))
@@ -56,7 +56,7 @@ Public Class CdbImportTests
     End Sub
 
     <Fact>
-    Sub C4_Typed_folder_lists_files_and_a_missing_one_keeps_the_list()
+    Sub Typed_folder_lists_files_and_a_missing_one_keeps_the_list()
         Dim dir As String = NewFolder()
         WriteBridge(dir)
         Dim app = Start()
@@ -78,7 +78,7 @@ Public Class CdbImportTests
     End Sub
 
     <Fact>
-    Sub C5_Template_writes_fifteen_files_that_merge_back()
+    Sub Template_writes_fifteen_files_that_merge_back()
         Dim dir As String = NewFolder()
         Dim app = Start()
         app.Construction.SetFilePath(dir)
@@ -97,7 +97,7 @@ Public Class CdbImportTests
     End Sub
 
     <Fact>
-    Sub C6_Merge_writes_log_and_xml_input_file()
+    Sub Merge_writes_log_and_xml_input_file()
         Dim dir As String = NewFolder()
         WriteBridge(dir)
         Dim app = Start()
@@ -135,7 +135,7 @@ Public Class CdbImportTests
     End Sub
 
     <Fact>
-    Sub C7_Close_keeps_project_and_folder_and_hides_the_window()
+    Sub Close_keeps_project_and_folder_and_hides_the_window()
         Dim dir As String = NewFolder()
         Start()
         Using f As New frmMain

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Reading a BRIGADE result file at start (S2) and writing it back (S7).
+''' Reading a BRIGADE result file at start and writing it back.
 ''' </summary>
 <Collection("synolor")>
 Public Class BrigadeTests
@@ -107,7 +107,7 @@ Public Class BrigadeTests
     End Function
 
     <Fact>
-    Sub S2_Start_with_a_BRIGADE_file_reads_it_into_the_model()
+    Sub Start_with_a_BRIGADE_file_reads_it_into_the_model()
         Dim path = CdbFile()
         Using frm = Open(path)
             With synolorApp.Construction
@@ -173,7 +173,7 @@ Public Class BrigadeTests
     End Function
 
     <Fact>
-    Sub S7_Write_BRIGADE_file_rebuilds_the_node_lines_and_copies_the_rest()
+    Sub Write_BRIGADE_file_rebuilds_the_node_lines_and_copies_the_rest()
         Dim source = CdbInput()
         Dim read As String
         Dim path As String = IO.Path.Combine(NewFolder(), "out.xml")

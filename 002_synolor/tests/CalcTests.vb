@@ -46,7 +46,7 @@ Public Class CalcTests
     End Function
 
     <Fact>
-    Sub S5_Calculate_fills_the_fatigue_buffers_and_the_status_list()
+    Sub Calculate_fills_the_fatigue_buffers_and_the_status_list()
         Dim c As clsConcreteDesigner = Model()
         For Each method As enumMethod In {enumMethod.eMethod_NN2Road_bridge, enumMethod.eMethod_NN3Railway_bridge}
             c.Fatigue.Metod = method
@@ -74,7 +74,7 @@ Public Class CalcTests
     End Sub
 
     <Fact>
-    Sub S5_Classification_with_higher_class_values_needs_more_reinforcement()
+    Sub Classification_with_higher_class_values_needs_more_reinforcement()
         Dim c As clsConcreteDesigner = Model()
         With c.Classification
             For s As Integer = 0 To 2
@@ -108,7 +108,7 @@ Public Class CalcTests
     End Sub
 
     <Fact>
-    Sub S5_Fatigue_tension_side_is_found_on_the_sections_own_geometry()
+    Sub Fatigue_tension_side_is_found_on_the_sections_own_geometry()
         Dim c As clsConcreteDesigner = Model()
         ' Section 0, the first calculated: 400 kN compression at the top face (Nexc 0) and -20 kNm,
         ' constant, so the bottom is in tension and no stress range arises.
@@ -124,7 +124,7 @@ Public Class CalcTests
     End Sub
 
     <Fact>
-    Sub S5_A_model_with_no_lines_calculates_nothing()
+    Sub A_model_with_no_lines_calculates_nothing()
         StartTests.Start().Dispose()
         Assert.False(synolorApp.Construction.CheckModifierad(True))
         synolorApp.Construction.AddReinforcment()

@@ -11,7 +11,7 @@ Public Class DialogTests
     End Function
 
     <Fact>
-    Sub S2_Brigade_dialog_keeps_the_file_on_OK_and_clears_it_on_Cancel()
+    Sub Brigade_dialog_keeps_the_file_on_OK_and_clears_it_on_Cancel()
         StartTests.Start()
         With synolorApp.Construction.ReadBrigadeFile
             .FileName = "bridge.xml"
@@ -43,7 +43,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Sub S3_Parameters_show_validate_and_keep_values()
+    Sub Parameters_show_validate_and_keep_values()
         StartTests.Start()
         Dim fatigue = synolorApp.Construction.Fatigue
         Using dlg As New dlgParam
@@ -100,7 +100,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Sub S4_Print_selection_parents_clear_their_children_and_OK_keeps_the_choices()
+    Sub Print_selection_parents_clear_their_children_and_OK_keeps_the_choices()
         StartTests.Start()
         Dim construction = synolorApp.Construction
         construction.Graphics.ifULS_As_Requirement.Value = True
@@ -129,7 +129,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Sub S10_About_shows_the_about_rows()
+    Sub About_shows_the_about_rows()
         Using f = StartTests.Start()
             f.Show()
             Assert.Equal("synolor", MessageCaption(Sub() f.mnuAbout.PerformClick()))

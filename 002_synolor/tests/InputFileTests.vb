@@ -23,7 +23,7 @@ Public Class InputFileTests
     End Sub
 
     <Fact>
-    Sub S8_Save_then_Open_in_a_new_start_gives_back_parameters_fatigue_values_and_stirrups()
+    Sub Save_then_Open_in_a_new_start_gives_back_parameters_fatigue_values_and_stirrups()
         Dim path As String = IO.Path.Combine(NewFolder(), "a.xml")
         Using f = StartTests.Start()
             f.Show()
@@ -70,7 +70,7 @@ Public Class InputFileTests
     End Sub
 
     <Fact>
-    Sub S9_Stirrup_ranges_from_CSV_land_where_the_fatigue_shear_check_reads_them()
+    Sub Stirrup_ranges_from_CSV_land_where_the_fatigue_shear_check_reads_them()
         Using f = StartTests.Start()
             AddModel()
             Dim data As clsAsShearBuffer = synolorApp.Construction.CurrentReinforcment.AsShear.Data

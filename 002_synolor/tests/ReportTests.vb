@@ -26,7 +26,7 @@ Public Class ReportTests
     End Function
 
     <Fact>
-    Sub S6_Report_shows_the_chosen_parts_for_the_chosen_sections()
+    Sub Report_shows_the_chosen_parts_for_the_chosen_sections()
         Using f = Model()
             With synolorApp.Construction.Reportstd
                 .IncludeULSBending = True
@@ -58,7 +58,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Sub S6_Report_on_a_road_bridge_first_calculates_the_factors_it_prints()
+    Sub Report_on_a_road_bridge_first_calculates_the_factors_it_prints()
         Using f = Model()
             synolorApp.Construction.Fatigue.Metod = enumMethod.eMethod_NN2Road_bridge
             f.mnuReport.PerformClick()

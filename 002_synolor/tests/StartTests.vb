@@ -14,7 +14,7 @@ Public Class StartTests
     End Function
 
     <Fact>
-    Sub S1_Start_without_argument_opens_the_design_window()
+    Sub Start_without_argument_opens_the_design_window()
         Using f = Start()
             f.Show()
             Assert.True(f.Visible)
