@@ -136,8 +136,8 @@ Public Class clsBrigadeReader
     Private Function InitializeNode(id As String) As Node
         Dim node As New Node
         node.NodeNumber = id
-        Dim bendForce(0) As NodeSectionForces
-        node.SectionForces = bendForce
+        Dim sectionForces(0) As NodeSectionForces
+        node.SectionForces = sectionForces
         node.SectionForces(0) = New NodeSectionForces
         node.Geometry = New NodeGeometry
 

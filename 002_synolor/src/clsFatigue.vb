@@ -400,7 +400,7 @@ Public Class clsFatigue
                     ByRef fNEdmax As Single, ByRef fMEdmax As Single, ByRef fVEdmax As Single, _
                     ByRef bSupport As Boolean)
         Dim fNEk0min, fMEk0min, fVEk0min, fNEk0max, fMEk0max, fVEk0max As Single
-        Dim f1 As Single
+        Dim fFaktor As Single
 
         PermBending.Load(lLinje, lNr, fNEdmin, fMEdmin, fVEdmin, fNEdmax, fMEdmax, fVEdmax, Nothing)
         ' Variable bending is added only for road bridges. Railway and Palmgren-Miner use
@@ -428,17 +428,17 @@ Public Class clsFatigue
         'ok begränsning av spänningsvidd Sc !2
         CyclicBending.Load(lLinje, lNr, fNEk0min, fMEk0min, fVEk0min, fNEk0max, fMEk0max, fVEk0max, Nothing)
         If RoadBridge Then
-            f1 = RoadFaktor.Faktor(lNr)
+            fFaktor = RoadFaktor.Faktor(lNr)
             bSupport = RoadFaktor.Support(lNr)
             ' Only road bridges scale the cyclic part by the section factor. Example: base 80,
-            ' cyclic -20 and 30, f1 = 1.2 gives 56 and 116. Other methods add the cyclic forces
+            ' cyclic -20 and 30, fFaktor = 1.2 gives 56 and 116. Other methods add the cyclic forces
             ' unscaled.
-            fNEdmin = fNEdmin + fNEk0min * f1
-            fMEdmin = fMEdmin + fMEk0min * f1
-            fVEdmin = fVEdmin + fVEk0min * f1
-            fNEdmax = fNEdmax + fNEk0max * f1
-            fMEdmax = fMEdmax + fMEk0max * f1
-            fVEdmax = fVEdmax + fVEk0max * f1
+            fNEdmin = fNEdmin + fNEk0min * fFaktor
+            fMEdmin = fMEdmin + fMEk0min * fFaktor
+            fVEdmin = fVEdmin + fVEk0min * fFaktor
+            fNEdmax = fNEdmax + fNEk0max * fFaktor
+            fMEdmax = fMEdmax + fMEk0max * fFaktor
+            fVEdmax = fVEdmax + fVEk0max * fFaktor
         Else
             ' bSupport is true only when a road bridge reports a support at this section.
             bSupport = False
@@ -522,7 +522,7 @@ Public Class clsFatigue
            ByRef fNEdmin As Single, ByRef fMEdmin As Single, ByRef fVEdmin As Single, _
            ByRef fNEdmax As Single, ByRef fMEdmax As Single, ByRef fVEdmax As Single)
         Dim fNEk0min, fMEk0min, fVEk0min, fNEk0max, fMEk0max, fVEk0max As Single
-        Dim f1 As Single
+        Dim fFaktor As Single
 
         PermShear.Load(lLinje, lNr, fNEdmin, fMEdmin, fVEdmin, fNEdmax, fMEdmax, fVEdmax, Nothing)
         If RoadBridge Then
@@ -548,13 +548,13 @@ Public Class clsFatigue
         'ok begränsning av spänningsvidd Sc !2
         CyclicShear.Load(lLinje, lNr, fNEk0min, fMEk0min, fVEk0min, fNEk0max, fMEk0max, fVEk0max, Nothing)
         If RoadBridge Then
-            f1 = RoadFaktor.Faktor(lNr)
-            fNEdmin = fNEdmin + fNEk0min * f1
-            fMEdmin = fMEdmin + fMEk0min * f1
-            fVEdmin = fVEdmin + fVEk0min * f1
-            fNEdmax = fNEdmax + fNEk0max * f1
-            fMEdmax = fMEdmax + fMEk0max * f1
-            fVEdmax = fVEdmax + fVEk0max * f1
+            fFaktor = RoadFaktor.Faktor(lNr)
+            fNEdmin = fNEdmin + fNEk0min * fFaktor
+            fMEdmin = fMEdmin + fMEk0min * fFaktor
+            fVEdmin = fVEdmin + fVEk0min * fFaktor
+            fNEdmax = fNEdmax + fNEk0max * fFaktor
+            fMEdmax = fMEdmax + fMEk0max * fFaktor
+            fVEdmax = fVEdmax + fVEk0max * fFaktor
         Else
             fNEdmin = fNEdmin + fNEk0min
             fMEdmin = fMEdmin + fMEk0min
@@ -567,7 +567,7 @@ Public Class clsFatigue
     Private Sub FatPrint(ByVal Lines As List(Of Integer), ByRef lAntalSnitt As Integer, _
             ByRef eFatTyp As enumFatigueForces)
         Dim fNEdmin, fMEdmin, fVEdmin, fNEdmax, fMEdmax, fVEdmax As Single
-        Dim f10 As Single
+        Dim fFaktor As Single
         Dim str_en = {"Fatigue, Sections forces bending reinforcment.................@", _
                      "Fatigue, Sections forces bending concrete.....................@", _
                      "Fatigue, Sections forces cyclic bend..........................@", _
@@ -621,10 +621,10 @@ Public Class clsFatigue
                         End If
                     End If
                     If bSupportRoadbridge Then
-                        f10 = RoadFaktor.Faktor(lNr)
+                        fFaktor = RoadFaktor.Faktor(lNr)
                         synolorApp.Doc.AddWrite({"A", "I6", "1X", "F9.1", "F9.1", "F9.1", "F9.1", "F9.1", "F9.1", "F6.2"}, _
                                     {clsLines.desc4(lLinje), lNr + 1, _
-                                     fNEdmin, fMEdmin, fVEdmin, fNEdmax, fMEdmax, fVEdmax, f10})
+                                     fNEdmin, fMEdmin, fVEdmin, fNEdmax, fMEdmax, fVEdmax, fFaktor})
 
                     Else
                         synolorApp.Doc.AddWrite({"A", "I6", "1X", "F9.1", "F9.1", "F9.1", "F9.1", "F9.1", "F9.1"}, _
